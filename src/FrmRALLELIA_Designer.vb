@@ -1,0 +1,4 @@
+Partial Class FrmRALLELIA
+    Inherits System.Windows.Forms.Form
+
+End Class
