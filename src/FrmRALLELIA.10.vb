@@ -525,8 +525,8 @@ Partial Public Class FrmRALLELIA
             Case "F"
                 xx = Exit_From_XXX_mode(sCard_version.Substring(0, 9), "Fill-mode")
 
-            Case "L"
-                If sCard_version.Substring(0, 8) = "ELRELIO-WIM" Then
+            Case "L", "E"
+                If sCard_version.Substring(0, 11) = "ELRELIO-WIM" Then
                     xx = 9
                 ElseIf sCard_version.Substring(0, 3) = "Liw" Then
                     xx = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Liw-mode")

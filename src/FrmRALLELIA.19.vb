@@ -208,7 +208,7 @@ Partial Public Class FrmRALLELIA
         End If
         LogDataFileMessage &= "Do you want to proceed?" & vbLf & vbCr
         LogDataFileMessage &= vbLf & vbCr
-        ReturnValue = MessageBox.Show(LogDataFileMessage, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ciFilter_Max)
+        ReturnValue = MessageBox.Show(LogDataFileMessage, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, CType(ciFilter_Max, MessageBoxDefaultButton))
 
         If ReturnValue = DialogResult.Yes Then
             Return True
@@ -218,7 +218,7 @@ Partial Public Class FrmRALLELIA
     End Function
 
     Private Function Are_you_sure_ToClear(ByVal sClearString As String) As Boolean
-        Dim ReturnValue As DialogResult = MessageBox.Show("Are you sure you want to clear " & sClearString, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, ciFilter_Max)
+        Dim ReturnValue As DialogResult = MessageBox.Show("Are you sure you want to clear " & sClearString, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, CType(ciFilter_Max, MessageBoxDefaultButton))
         If ReturnValue = DialogResult.Yes Then
             Return True
         Else

@@ -285,7 +285,7 @@ Partial Public Class FrmRALLELIA
     Dim RS485address_Flag As Boolean = False
     Dim Flag_CreateLogFile_Name As Boolean = False
     Dim Flag_UserClosesApplication As Boolean = False
-    Dim Flag_CreateLogFile As Boolean = False
+    Friend Flag_CreateLogFile As Boolean = False
     Dim btnStartLog_StartFaceColor As System.Drawing.Color = System.Drawing.Color.Green
     Dim SaveToLog_Flag As Boolean = False
     Dim LogChW_File_Name As String = "ChW_Log_File_Name.txt"
@@ -336,11 +336,6 @@ Partial Public Class FrmRALLELIA
     Dim ErrorClear_Flag As Boolean = False
 
 
-    ''' <summary>
-    ''' With no As clause this field is typed Object and holds a boxed Integer 0, so arithmetic and
-    ''' comparisons on it are late bound.
-    ''' </summary>
-    Dim iSP_Changed_StartTime = 0
     Dim Set_Point_Changed_Flag As Integer = 0
 
 

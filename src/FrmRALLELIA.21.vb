@@ -365,11 +365,11 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Private Sub RB_CatchWeigher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB_CatchWeigher.Click
-
+        RB_CatchWeigher___Click(sender)
     End Sub
 
     Private Sub RB_CheckWeigher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB_CheckWeigher.Click
-
+        RB_CheckWeigher_____Click(sender)
     End Sub
     Private Sub ReadFromFileCheckCatchParameters()
         Dim intFile As Integer

@@ -810,4 +810,112 @@ Partial Public Class FrmRALLELIA
         Return Is_BoardParam_As_LibParam
     End Function
 
+    ''' <summary>
+    ''' The Operate run, modelled on Do_Statistics_Test_Process. It runs while RunOperate_Flag holds
+    ''' (Start sets it, Stop clears it) and only on a board with the check-weigher right. Each result
+    ''' line is "&lt;item number&gt; &lt;error code&gt; &lt;weight&gt; &lt;outputs 4..1 inputs 4..1&gt;" and a CR. Each pass
+    ''' also services the flags that the buttons and Ctrl keys raise for this loop.
+    ''' </summary>
+    Public Sub Do_Operate_process_with_Outputs()
+        Dim iResult, ik, iBar, iPass As Integer : Dim sBuf, sR, sHist As String : Dim arrR() As String
+        Dim sModuleFunction As String = "Do_Operate_process_with_Outputs"
+        If Not (ChW_sisma_Exist_Flag And RunOperate_Flag) Then Exit Sub
+        Try
+            ' Library_Board_test calls in with the port closed, so it is reopened as in do_A2D_WGT.
+            m_CommPort.Close()
+            m_CommPort.Open(m_ELRELIOPort, iBaudRateCur, 8, COMport_DirectUSB.DataParity.Parity_None, COMport_DirectUSB.DataStopBit.StopBit_1, 4096)
+        Catch ee As System.Exception
+            GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sModuleFunction & " " & ee.Message) : Exit Sub
+        End Try
+        sBuf = "" : iPass = 0 : Do_Big_V()
+        If Do_GetResultsimmediately(True) <> 1 Then GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sModuleFunction & " ik <> 1")
+        While RunOperate_Flag
+            Try
+                iResult = m_CommPort.ReadCOM(500)
+                sBuf = sBuf & m_CommPort.InputStreamString.Substring(0, iResult)
+            Catch ee As System.Exception
+                ' A timeout only means that no item was weighed; the loop goes round again.
+                If ee.Message.IndexOf("Read Error: Timeout error") < 0 Then GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sModuleFunction & " " & ee.Message)
+            End Try
+            ' A chunk may end inside a line or hold several lines. Every complete line is handled
+            ' here, and the rest waits in sBuf for the next chunk.
+            ik = sBuf.IndexOf(vbCr)
+            While ik >= 0
+                sR = sBuf.Substring(0, ik).Replace(vbLf, " ").Trim : sBuf = sBuf.Substring(ik + 1) : ik = sBuf.IndexOf(vbCr)
+                While sR.IndexOf("  ") >= 0 : sR = sR.Replace("  ", " ") : End While
+                arrR = sR.Split(" "c)
+                If arrR.Length < 3 Then Continue While
+                If DecSym <> "." Then arrR(2) = arrR(2).Replace(".", DecSym)
+                If Not IsNumeric2(arrR(2)) Then Continue While
+                Try
+                    DLEDResultWeight.Text = CSng(arrR(2)).ToString(gsCurResolutionFormat)
+                    If IsNumeric2(arrR(1)) Then iCHW_ErrorCode = CInt(arrR(1))
+                    LbLErrorCode.Text = CStr(iCHW_ErrorCode)
+                    If iCHW_ErrorCode = 0 Then LbLErrorCode.BackColor = Color.White Else LbLErrorCode.BackColor = Color.Red
+                    If arrR.Length > 3 AndAlso arrR(3).Length >= 8 Then
+                        Do_CHW_Outputs(arrR(3).Substring(0, 4)) : Do_CHW_Inputs(arrR(3).Substring(4, 4))
+                    End If
+                    If RunStatistics_Test2_Flag Then
+                        ' Start Statistics suspends Operate's summaries until Stop Statistics or Save.
+                        Do_Statistics_Test2_Math(arrR(2))
+                    Else
+                        ' Do_TotalSummery takes fResultWeight from DLEDResultWeight. Do_Last_Average counts
+                        ' the last-N summary from LstbxHistoryWgt (at most iMaxItemsLast weights) and runs
+                        ' last, so its percentages are of the items held, as the board counts its fail %.
+                        Do_TotalSummery()
+                        fTotalWgt_result += fResultWeight : LbLTotalWeight.Text = fTotalWgt_result.ToString(gsCurResolutionFormat)
+                        sHist = arrR(0).PadLeft(5) & "  " & DLEDResultWeight.Text
+                        LstbxHistory.Items.Insert(0, sHist) : LstbxHistoryWgt.Items.Insert(0, fResultWeight)
+                        While LstbxHistoryWgt.Items.Count > iMaxItemsLast
+                            LstbxHistoryWgt.Items.RemoveAt(LstbxHistoryWgt.Items.Count - 1) : LstbxHistory.Items.RemoveAt(LstbxHistory.Items.Count - 1)
+                        End While
+                        Do_History_Weight() : Do_Last_Average()
+                        ' The graph grows to iMaxItemsLastGraph bars, and then scrolls left.
+                        If iMaxItemsLastGraph > 0 Then
+                            If NumberOfLevelBars < iMaxItemsLastGraph Then
+                                Init_LevelBar(NumberOfLevelBars, fGraphItemWidth) : iBar = NumberOfLevelBars - 1
+                            Else
+                                UpDateLevelBars() : iBar = iMaxItemsLastGraph - 1
+                            End If
+                            Do_Last_Level_bar(iBar, Math.Max(0, Math.Min(100, Get_Value_for_graph(fResultWeight))), sHist)
+                        End If
+                        toolTip1.SetToolTip(DLEDResultWeight, sHist) : btnShowDetails.Enabled = True
+                        If SaveToLog_Flag Then Do_Statistics_TestF_Math(arrR(2))
+                    End If
+                Catch ee As System.Exception
+                    GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sModuleFunction & " " & ee.Message)
+                End Try
+            End While
+
+            Do_G_Flag(True)
+            If P_Flag2 = P_Flag_P_Key Then Do_P_Flag2()
+            If P_Flag2 = P_Flag_P_W Then Do_Buffers_Array() : P_Flag2 = P_Flag_No
+            If ErrorClear_Flag Then
+                iCHW_ErrorCode = 0 : LbLErrorCode.Text = "0" : LbLErrorCode.BackColor = Color.White : ErrorClear_Flag = False
+            End If
+            ' The clear buttons have already cleared the summaries; a half-received line goes with them.
+            If ClearLastSummery_Flag Or ClearTotalSummery_Flag Then
+                sBuf = "" : ClearLastSummery_Flag = False : ClearTotalSummery_Flag = False
+            End If
+            ' SaveCorrectionFactorToboard reopens the port; 2 lets the library file follow on Save_Board_Flag.
+            If iSaveCorrectionFactorToboard_Flag = 1 Then
+                SaveCorrectionFactorToboard() : iSaveCorrectionFactorToboard_Flag = 2 : Save_Board_Flag = True
+            End If
+            If Flag_CreateLogFile_Name Then
+                Flag_CreateLogFile_Name = False
+                If CreateLogFile() Then
+                    RestoreStartLogButton()
+                    If Flag_UserClosesApplication Then Do_End_Application() : RunOperate_Flag = False
+                End If
+                Flag_UserClosesApplication = False
+            End If
+            ' Both check iCHW_ErrorCode: 503 (fail % above the fail limit) flashes and shakes the
+            ' fail % label, 529 shows the auto-zero message, and otherwise the label stays red.
+            iPass += 1 : Do_Flash_FailError() : Do_Vibration_FailError(iPass)
+            System.Windows.Forms.Application.DoEvents()
+        End While
+        iResult = Do_GetResultsimmediately(False)
+        If iResult <> 0 Then GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sModuleFunction & " ik < > 0")
+    End Sub
+
 End Class

@@ -180,10 +180,10 @@ exit_from_if_1:
         End If
 
         ii = sCard_version.IndexOf("-WIM/V")
-        ' The version sits right after the 10-character prefix "ELRELIO-WIM/V". Substring(10, 4)
-        ' needs at least 14 characters, and its four characters become fCard_version.
+        ' The version sits right after the 13-character prefix "ELRELIO-WIM/V". Substring(13, 4)
+        ' needs at least 17 characters, and its four characters become fCard_version.
         If ii >= 4 Then
-            sVersion = sCard_version.Substring(10, 4)
+            sVersion = sCard_version.Substring(13, 4)
             fCard_version = Convert.ToSingle(sVersion)
         Else
             'Not ELRELIO-WIM/Vn
@@ -197,9 +197,9 @@ exit_from_if_1:
         zast.ProgressBar1.Value = 20
         Init_ReadAfterSave_Flag(1)
 
-        ' The first 11 characters pick the parameter group for each board generation. V1 and V5
+        ' The first 14 characters pick the parameter group for each board generation. V1 and V5
         ' load no group.
-        Select Case sCard_version.Substring(0, 11)
+        Select Case sCard_version.Substring(0, 14)
             Case "ELRELIO-WIM/V1"
 
             Case "ELRELIO-WIM/V2"
@@ -529,9 +529,9 @@ Read_data:
                     sCard_version = m_CommPort.InputStreamString
                     Dim iInValidCode As Short
 
-                    ' The version digits start at iDotPos + 1, so index 10 for the
+                    ' The version digits start at iDotPos + 1, so index 13 for the
                     ' "ELRELIO-WIM/Vn.nn" layout.
-                    iDotPos = 9
+                    iDotPos = 12
                     cIDString = sCard_version.Substring(0, 1)
                     Select Case cIDString
 
@@ -561,7 +561,7 @@ Read_data:
                                 Case 0
                                     End
                                 Case 9
-                                    iDotPos = 9
+                                    iDotPos = 12
                                 Case Else
                                     m_CommPort.Close()
                                     Return False
