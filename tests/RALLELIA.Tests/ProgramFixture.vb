@@ -81,6 +81,12 @@ Public Class ProgramFixture
         Return Ui(Function() mi.Invoke(Form, args))
     End Function
 
+    ''' <summary>Clicks a control (a button, a label, a stand-in MultimediaButton) on the window thread.</summary>
+    Public Sub Click(ByVal ctl As Control)
+        Dim mi As MethodInfo = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Form.BeginInvoke(New Action(Sub() mi.Invoke(ctl, {EventArgs.Empty})))
+    End Sub
+
     Public Shared Sub WaitFor(ByVal cond As Func(Of Boolean), ByVal iMs As Integer)
         Dim sw As Stopwatch = Stopwatch.StartNew()
         Do Until cond()
