@@ -154,10 +154,7 @@ Public Class FrmSelectPort
         If iPort < 1 OrElse iPort > ciMaxPort OrElse COMM_PortsNotELRELIO_WIM(iPort) = 1 Then
             iPort = Select_Port_by_User()
             If iPort < 1 Then
-                ' The loop would go on to read the board's version, which was never read;
-                ' Do_End_Application returns until the message loop ends, so End here.
                 Do_End_Application()
-                End
                 Return 0
             End If
             ' A port the user picks is scanned afresh.

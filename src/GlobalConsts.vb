@@ -170,19 +170,14 @@ Namespace Global.CommunicationGlobals
             Add_to_ErrorLogFileName("DoStop " & sCurrentStopMessage & " " & New StackTrace(1).GetFrame(0).GetMethod().Name)
         End Sub
 
-        Private bEnding As Boolean = False
-
-        ''' <summary>Closes the port and ends the program; the caller goes on until the message loop ends.</summary>
+        ''' <summary>Closes the port and ends the program (its start-up loop never returns by itself).</summary>
         Public Sub Do_End_Application()
-            If bEnding Then Exit Sub
-            bEnding = True
             m_CommPort.Close()
-            Application.Exit()
+            End
         End Sub
 
         ''' <summary>Asks before leaving; True = leave.</summary>
         Public Function gWarningBeforeExit(ByVal frm As Form, ByVal sText As String) As Boolean
-            If bEnding Then Return True
             Dim r As DialogResult = MessageBox.Show(frm, sAreUsureUwant2ExitFromLCW & sText, "Attention!!!",
                 MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
             Return r = DialogResult.Yes
