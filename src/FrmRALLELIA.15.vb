@@ -191,7 +191,7 @@ Partial Public Class FrmRALLELIA
             txtStaticWeight.Text = (fSumStaticWeight / iCounterSumStaticWeight).ToString("0.000") : txtStaticWeight.ForeColor = Color.Blue : txtStaticWeight.BackColor = Color.Yellow
             btnOkStaticWeight.Enabled = True : btnRunCalibProcess.Enabled = True : iStartStaticWeightTime = 1
         Else
-            fSumStaticWeight += fCurStaticWeight : iCounterSumStaticWeight += 1 'Count Data
+            fSumStaticWeight += CSng(DLED_CurWgt.Text) : iCounterSumStaticWeight += 1 'Count Data
         End If
     End Sub
     Public Sub Do_Statistics_Test_Process()

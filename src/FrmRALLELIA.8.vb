@@ -274,11 +274,12 @@ exit_from_if_2:
 
             fGraphItemWidth = Get_iGraphItemWidth(iMaxItemsLastGraph)
             Init_Tab_Operate()
+            ' Save to Board writes the library file with or without the check-weigher right.
+            Create_Lib_Dir()
+            Init_LibParamNames()
+            Read_Material_name()
             If ChW_sisma_Exist_Flag = True Then
 
-                Create_Lib_Dir()
-                Init_LibParamNames()
-                Read_Material_name()
                 Library_Board_test()
             End If
 
@@ -727,7 +728,7 @@ restart_point:
 
                         UserClickedSetPoint_Flag = False
                     End If
-                    If iStartStaticWeightTime > 0 Then Do_StaticWeight()
+                    If iStartStaticWeightTime > 2 Then Do_StaticWeight()
                     TestCounter = TestCounter + 1
                     ' Wraps to 0, which still satisfies Mod 5 = 0, so the display cadence stays
                     ' regular.
