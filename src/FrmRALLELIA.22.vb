@@ -381,13 +381,13 @@ Partial Public Class FrmRALLELIA
         Try
             ' Both paths are built from the current directory, not the application folder. The
             ' viewer receives "$" followed by the graph file path.
-            PathName_file_out = CurDir() & "\Hisgraph.exe "
+            PathName_file_out = CurDir() & "\Hisgraph.exe"
             New_PathName_file_out = CurDir() & "\" & LastSavedFile_Short
 
 
             While True
                 If File.Exists(PathName_file_out) Then
-                    Shell(PathName_file_out & "$" & New_PathName_file_out, AppWinStyle.NormalFocus)
+                    Shell(PathName_file_out & " $" & New_PathName_file_out, AppWinStyle.NormalFocus)
                 ElseIf File.Exists(MainHistoryGraphFile) Then
                     File.Copy(MainHistoryGraphFile, PathName_file_out, True)
                     j = j + 1
