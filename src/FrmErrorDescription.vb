@@ -31,9 +31,9 @@ Public Class FrmErrorDescription
         Flag_Frm_ErrorDescription_OPEN = False
     End Sub
 
-    Private Sub FrmErrorDescription_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' Activated fires each time the window regains focus, so the texts and heights are rebuilt
-        ' on every activation, not just the first.
+    Private Sub FrmErrorDescription_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load, MyBase.Activated
+        ' Load fills the texts and heights within Show, before the caller reads them (Activated
+        ' may come later); Activated rebuilds them each time the window regains focus.
         Init_500ErrorArray()
     End Sub
 

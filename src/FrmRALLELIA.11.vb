@@ -295,12 +295,12 @@ Partial Public Class FrmRALLELIA
   End Sub
   Private Sub GrPortName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
   End Sub
-  Private Sub GrPortName_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+  Private Sub GrPortName_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GrPortName.MouseMove
     ' Saved for the Ctrl+B check, in GrPortName client coordinates.
     Cursor_Xb = e.X
     Cursor_Yb = e.Y
   End Sub
-  Private Sub GrPortName_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub GrPortName_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GrPortName.MouseLeave
     Cursor_Xb = -1
     Cursor_Yb = -1
   End Sub
