@@ -27,7 +27,7 @@ Public Class StartUpTests
 
     <Fact>
     Public Sub A_port_with_no_board_is_refused()
-        P.StartBoard(7, "sleep 600")
+        P.StartBoard(7, "dd of=/dev/null status=none")
         P.Shown("")
         Assert.False(CBool(P.Run("Is_ELRELIO_Port", 7)))
         Assert.True(P.Shown("Could not open 7 port"))
