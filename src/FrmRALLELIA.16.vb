@@ -454,6 +454,7 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Private Sub TbC_CHW_Parameters_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbC_CHW_Parameters.Click
+        If btnSaveToBoard.Enabled AndAlso TbC_CHW_Parameters.SelectedIndex <> Prev_tab_index Then Show_MsgBox_Param_wereNotSavedToBoard()
         Tab_General_Click()
         If Flag_VirtualKeyBoard_is_Open Then
             frmKeyBoard_HideShow()

@@ -216,11 +216,11 @@ Namespace Global.CommunicationGlobals
             Return sb.ToString()
         End Function
 
-        ''' <summary>Enables a MultimediaButton and shows it so, as Do_btnSaveToBord_Enabled2 does.</summary>
+        ''' <summary>Enables a MultimediaButton and colours it so, as Do_btnSaveToBord_Enabled2 does.</summary>
         Public Sub Do_mm_button_Enabled(ByVal btn As NineRays.Win.Widgets.MultimediaButton, ByVal bEnabled As Boolean)
             btn.Enabled = bEnabled
-            btn.ForeColor = If(bEnabled, Color.Black, Color.Gray)
-            btn.Refresh()
+            btn.ForeColor = If(bEnabled, Color.Black, Color.LightGray)
+            btn.FaceColor = If(bEnabled, Color.LightSteelBlue, Color.White)
         End Sub
 
         '--- Board calls ----------------------------------------------------------------------

@@ -146,6 +146,24 @@ Public Class ParameterTests
     End Sub
 
     <Fact>
+    Public Sub Leaving_the_tab_with_unsaved_changes_asks_first()
+        Dim bRunning As Boolean = StopAndShowTab(1)
+        Try
+            P.Ui(Sub() P.Form.txtSP1.Text = "1.500")
+            P.Shown("")
+            P.Answers.Enqueue(DialogResult.Cancel)
+            P.Ui(Sub() P.Form.TbC_CHW_Parameters.SelectedIndex = 0)
+            P.Click(P.Form.TbC_CHW_Parameters)
+            ProgramFixture.WaitFor(Function() P.Answers.Count = 0, 5000)
+            Assert.True(P.Shown("Some parameters have changed"))
+            Assert.Equal(1, P.Ui(Function() P.Form.TbC_CHW_Parameters.SelectedIndex))
+        Finally
+            P.Run("UnDo_All_Changes")
+            RestoreOperate(bRunning)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Start_with_unsaved_changes_asks_first()
         Dim bRunning As Boolean = StopAndShowTab(1)
         Try
