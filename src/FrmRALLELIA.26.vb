@@ -905,7 +905,7 @@ Partial Public Class FrmRALLELIA
                 Flag_CreateLogFile_Name = False
                 If CreateLogFile() Then
                     RestoreStartLogButton()
-                    If Flag_UserClosesApplication Then Do_End_Application() : RunOperate_Flag = False
+                    If Flag_UserClosesApplication Then Do_End_Application()
                 End If
                 Flag_UserClosesApplication = False
             End If

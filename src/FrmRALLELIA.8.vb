@@ -407,7 +407,7 @@ exit_from_if_2:
             End If
         Next i
     End Sub
-    Private Function IsPortAvailable(ByVal ComPort As Integer) As Boolean
+    Friend Function IsPortAvailable(ByVal ComPort As Integer) As Boolean
         ' A port counts as available only if it opens and closes without an exception. Any failure
         ' returns False.
         Try

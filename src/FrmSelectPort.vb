@@ -260,23 +260,11 @@ Public Class FrmSelectPort
         LbLHint.Text = "Looking for ports, please wait..."
         LbLHint.Refresh()
         For i = 1 To ciMaxPort
-            If Is_Port_Openable(i) Then Ports.Add(i)
+            If Master_M_Form.IsPortAvailable(i) Then Ports.Add(i)
             ProgressBar1.Value = i * ProgressBar1.Maximum \ ciMaxPort
             If i Mod 32 = 0 Then Application.DoEvents()
         Next i
         Return Ports
-    End Function
-
-    ''' <summary>A port counts when it opens and closes without an exception.</summary>
-    Private Function Is_Port_Openable(ByVal iPort As Integer) As Boolean
-        Try
-            m_CommPort.Close()
-            m_CommPort.Open(iPort, iBaudRateCur, 8, COMport_DirectUSB.DataParity.Parity_None, COMport_DirectUSB.DataStopBit.StopBit_1, 4096)
-            m_CommPort.Close()
-            Return True
-        Catch
-            Return False
-        End Try
     End Function
 
     Private Function Port_Caption(ByVal iPort As Integer, Optional ByVal sSerialPrefix As String = "") As String
