@@ -865,11 +865,12 @@ Partial Public Class FrmRALLELIA
                         Do_TotalSummery()
                         fTotalWgt_result += fResultWeight : LbLTotalWeight.Text = fTotalWgt_result.ToString(gsCurResolutionFormat)
                         sHist = arrR(0).PadLeft(5) & "  " & DLEDResultWeight.Text
-                        LstbxHistory.Items.Insert(0, sHist) : LstbxHistoryWgt.Items.Insert(0, fResultWeight)
+                        LstbxHistory.Items.Insert(0, sHist) : LstbxHistoryWgt.Items.Insert(0, fResultWeight) : LastWgtDateTime = Now
                         While LstbxHistoryWgt.Items.Count > iMaxItemsLast
                             LstbxHistoryWgt.Items.RemoveAt(LstbxHistoryWgt.Items.Count - 1) : LstbxHistory.Items.RemoveAt(LstbxHistory.Items.Count - 1)
                         End While
                         Do_History_Weight() : Do_Last_Average()
+                        LbLAverageLastLast.Text = Get_Deviation().ToString(gsCurResolutionFormat)
                         ' The graph grows to iMaxItemsLastGraph bars, and then scrolls left.
                         If iMaxItemsLastGraph > 0 Then
                             If NumberOfLevelBars < iMaxItemsLastGraph Then

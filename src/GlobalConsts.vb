@@ -207,7 +207,7 @@ Namespace Global.CommunicationGlobals
             Dim sb As New System.Text.StringBuilder
             LastInvalidChar = ""
             For Each ch As Char In sName
-                If Array.IndexOf(Path.GetInvalidFileNameChars(), ch) >= 0 OrElse "\/:*?""<>|".IndexOf(ch) >= 0 Then
+                If Array.IndexOf(Path.GetInvalidFileNameChars(), ch) >= 0 OrElse "\/:*?""<>|,".IndexOf(ch) >= 0 Then
                     LastInvalidChar = ch
                 Else
                     sb.Append(ch)

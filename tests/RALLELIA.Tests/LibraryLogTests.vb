@@ -77,6 +77,8 @@ Public Class LibraryLogTests
                           P.Ui(Sub() P.Form.txtMaterial_Name.Text = "Ab*c")
                           Assert.Equal("Invalid Data: *", P.Ui(Function() P.Form.lblErrMessage.Text))
                           Assert.False(P.Ui(Function() P.Form.btnSaveToBoard.Enabled))
+                          P.Ui(Sub() P.Form.txtMaterial_Name.Text = "a,b")
+                          Assert.Equal("Invalid Data: ,", P.Ui(Function() P.Form.lblErrMessage.Text))
                       Finally
                           P.Ui(Sub() P.Form.txtMaterial_Name.Text = sOld)
                           P.Run("UnDo_All_Changes")
@@ -193,6 +195,7 @@ Public Class LibraryLogTests
             Assert.Contains("Unit: kg", s)
             Assert.Matches("\n50 (0\.999|1\.00\d)\r?\n", s)
             Assert.Contains("IMS", s)
+            Assert.Contains("StartDateTime:" & Now.ToString("dd\/MM\/yyyy "), s)
             Assert.Single(Directory.GetFiles(Path.Combine(P.WorkDir, "HISTORY"), "HG_*.txt"))
             ' The viewer the program started shows the file it was given.
             ProgramFixture.WaitFor(Function() Viewers().Any(), 20000)

@@ -42,6 +42,7 @@ Public Class OperateTests
         P.Ui(Sub() P.Form.TbC_CHW_Parameters.SelectedTab = tab)
         P.Click(P.Form.TbC_CHW_Parameters)
         P.Ui(Sub() P.Form.lblErrMessage.Text = "")
+        P.Run("Init_Last_Summery")
         P.Run("Init_Total_Summery")
         P.Run("Init_Statistics")
         P.Shown("")
@@ -63,6 +64,7 @@ Public Class OperateTests
             Assert.Equal({"50.0", "25.0", "25.0", "50.0"}, {Text(P.Form.LbLPcentPassT), Text(P.Form.LbLPcentUnderT), Text(P.Form.LbLPcentOverT), Text(P.Form.LbLPcentFailT)})
             Assert.Equal({"1.050", "0.700", "1.300", "1.000"}, {Text(P.Form.LbLAveragePassT), Text(P.Form.LbLAverageUnderT), Text(P.Form.LbLAverageOverT), Text(P.Form.LbLAverageFailT)})
             Assert.Equal("1.100", Text(P.Form.DLEDResultWeight))
+            WaitText(P.Form.LbLAverageLastLast, "0.217")
         Finally
             TearDown()
         End Try
