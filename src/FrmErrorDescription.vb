@@ -78,12 +78,12 @@ Public Class FrmErrorDescription
         s500ErrorArray(15) = ""
 
         'error 517
-        s500ErrorArray(17) = "517 - Sensor Timeout" & Chr(10) & Chr(13)
-        s500ErrorArray(17) = s500ErrorArray(17) & "                    Possibility #1: An object did not leave the sensor within the time " & Chr(10) & Chr(13)
-        s500ErrorArray(17) = s500ErrorArray(17) & "                           specified in the Sensor Timeout parameter " & Chr(10) & Chr(13)
-        s500ErrorArray(17) = s500ErrorArray(17) & "                           (in the 'Operator Parameters' tab)." & Chr(10) & Chr(13)
-        s500ErrorArray(17) = s500ErrorArray(17) & "                    Possibility #2: The Sensor Polarity parameter (in the 'General' tab)" & Chr(10) & Chr(13)
-        s500ErrorArray(17) = s500ErrorArray(17) & "                             is not defined well." & Chr(10) & Chr(13)
+        s500ErrorArray(17) = "517 - Sensor Timeout" & Chr(13) & Chr(10)
+        s500ErrorArray(17) = s500ErrorArray(17) & "                    Possibility #1: An object did not leave the sensor within the time " & Chr(13) & Chr(10)
+        s500ErrorArray(17) = s500ErrorArray(17) & "                           specified in the Sensor Timeout parameter " & Chr(13) & Chr(10)
+        s500ErrorArray(17) = s500ErrorArray(17) & "                           (in the 'Operator Parameters' tab)." & Chr(13) & Chr(10)
+        s500ErrorArray(17) = s500ErrorArray(17) & "                    Possibility #2: The Sensor Polarity parameter (in the 'General' tab)" & Chr(13) & Chr(10)
+        s500ErrorArray(17) = s500ErrorArray(17) & "                             is not defined well." & Chr(13) & Chr(10)
         ' Taller than the default 33 because this text spans several lines.
         i500ErrorHeight(17) = 133
 
@@ -120,7 +120,7 @@ Public Class FrmErrorDescription
             If s500ErrorArray(i500code) <> "" Then
                 ' Each entry starts with a line break and three spaces, so the list begins with a
                 ' break.
-                sTotalErrorList = sTotalErrorList & Chr(10) & Chr(13) & "   " & s500ErrorArray(i500code)
+                sTotalErrorList = sTotalErrorList & Chr(13) & Chr(10) & "   " & s500ErrorArray(i500code)
             Else
             End If
         Next

@@ -196,20 +196,22 @@ Partial Public Class FrmRALLELIA
         If txt_Test(sender, Min, max) Then
             fBoard = Convert.ToSingle(sender.text)
             fParam = fBoard
-            ' Each change to a value other than OldValue adds 1 to SaveToBoardCounter and 10 to
-            ' ProgressBar_max. Returning to OldValue takes them back.
+            ' A box that turns to a value other than OldValue adds 1 to SaveToBoardCounter and 10
+            ' to ProgressBar_max, once however many keys are typed. Returning to OldValue takes
+            ' them back.
+            Dim bWasNew As Boolean = sender.backcolor.Equals(System.Drawing.Color.LightGray)
             If fParam <> OldValue Then 'parameter is new
                 sender.backcolor = System.Drawing.Color.LightGray
                 Data1_are_changed_Flag = True
-                SaveToBoardCounter += 1
-                ProgressBar_max += 10
+                If Not bWasNew Then SaveToBoardCounter += 1
+                If Not bWasNew Then ProgressBar_max += 10
                 toolTip1.SetToolTip(sender, csBoard_parameter & OldValue)
             Else
                 Data1_are_changed_Flag = False
                 sender.backcolor = System.Drawing.Color.White
-                SaveToBoardCounter -= 1
+                If bWasNew Then SaveToBoardCounter -= 1
                 toolTip1.SetToolTip(sender, csParameter_address & sender.tag)
-                ProgressBar_max -= 10
+                If bWasNew Then ProgressBar_max -= 10
             End If
             Are_data_changed(0)
             ErrorLoControl.ForeColor = System.Drawing.Color.Black
@@ -284,6 +286,7 @@ Partial Public Class FrmRALLELIA
     Private Function Exit_From_XXX_mode(ByVal Card_Response As String, ByVal XXX_mode As String) As Integer
         'returns 1 if the board has left XXX_mode
         '        3 if Card_Response does not contain XXX_mode
+        '        0 if the board has not answered the exit within iRead_iter passes
 
         Dim iSleep1 As Integer = 800 'mS
         Dim iSleep2 As Integer = 200 'mS
@@ -375,10 +378,12 @@ Partial Public Class FrmRALLELIA
                     m_CommPort.WriteCOM("t")
                     System.Threading.Thread.Sleep(200)
 
-                    ' This keeps sending "x" until the reply holds "Exit from" or "ms=". There is
-                    ' no pass limit, so a board that never answers keeps the form here. Each
-                    ' unmatched pass takes about 800 + 150 + 200 = 1150 ms.
+                    ' This keeps sending "x" until the reply holds "Exit from" or "ms=", for at
+                    ' most iRead_iter passes; a board that never answers gives 0, as 'No' does.
+                    ' Each unmatched pass takes about 800 + 150 + 200 = 1150 ms.
                     While (1)
+                        iRead_iter -= 1
+                        If iRead_iter < 0 Then Return 0
                         m_CommPort.WriteCOM("x")
                         If A2D_WGT_Flag Then
                             lblErrMessage.Text = "Wait please!..."
@@ -415,20 +420,22 @@ Partial Public Class FrmRALLELIA
 
                 Catch exp As Exception
                     ' Any failure in the loop above reopens the port at the current rate and
-                    ' repeats the same exit handshake. This loop also has no pass limit and
-                    ' returns 1 on a match.
+                    ' repeats the same exit handshake within the passes left, returning 1 on a
+                    ' match.
                     m_CommPort.Close()
                     m_CommPort.Open(m_ELRELIOPort, iBaudRateCur, 8, COMport_DirectUSB.DataParity.Parity_None, COMport_DirectUSB.DataStopBit.StopBit_1, 4096)
 
                     ' OK, disable PC to controller commands
                     While (1)
+                        iRead_iter -= 1
+                        If iRead_iter < 0 Then Return 0
                         m_CommPort.WriteCOM("x")
                         System.Threading.Thread.Sleep(iSleep1)
                         Try
                             iRead = m_CommPort.ReadCOM(ci_MaxItemsLastGraph)
                         Catch exp1 As Exception
-                            ' After a failed read, iRead keeps its value from the previous pass,
-                            ' so a positive count from earlier reads InputStreamString again.
+                            ' A failed read counts as no reply.
+                            iRead = 0
                             DoStop()
                         End Try
                         If iRead > 0 Then

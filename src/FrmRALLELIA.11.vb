@@ -521,7 +521,6 @@ Partial Public Class FrmRALLELIA
     Coll.Add(TxtSensorEndDelay)
     Coll.Add(TxtSensorPolarityIndex)
     Coll.Add(txtShow_Reliability_Estimate)
-    Coll.Add(txtMaterial_Name)
   End Sub
 
   Private Function Validation_Test_Before_save2board() As Boolean

@@ -547,12 +547,12 @@ Partial Public Class FrmRALLELIA
                 strOutput = m_CommPort.InputStreamString
 
                 ' "-mode" or "OK" must appear after the first character to count. A read error
-                ' also ends the loop as success.
+                ' ends the loop as a failure.
                 If strOutput.IndexOf("-mode") > 0 Then
                     Return True
                 End If
             Catch ext As Exception
-                Return True
+                Return False
             End Try
 
             If strOutput.IndexOf("OK") >= 1 Then
@@ -760,8 +760,8 @@ Next_GoTo:
     End Function
     ''' <summary>
     ''' Return codes: 0 means "#" &amp; address &amp; CR was echoed on four consecutive reads (the
-    ''' first plus three repeats), 1 means a different reply, 2 means more bytes than that command,
-    ''' and 3 means an exception. Example: address 12 expects "#12" &amp; CR, 4 characters.
+    ''' first plus three repeats), 1 means a different reply or none, 2 means more bytes than that
+    ''' command, and 3 means an exception. Example: address 12 expects "#12" &amp; CR, 4 characters.
     ''' </summary>
     Public Function Command_n_(ByVal Rs485adr As Integer) As Integer
         Dim cnterrcount As Integer = 0
@@ -781,8 +781,6 @@ Check_n:
             If x > len_s Then
                 Return 2
             End If
-            ' When no bytes arrive, the function ends without a Return and yields 0, the same code
-            ' callers accept as a confirmed address.
             If x > 0 Then
                 StrIn = m_CommPort.InputStreamString
                 StrIn = StrIn.Substring(0, x)
@@ -798,7 +796,7 @@ Check_n:
                     Return 1
                 End If
             Else
-
+                Return 1
             End If
         Catch ext As Exception
             Return 3

@@ -265,6 +265,7 @@ Partial Public Class FrmRALLELIA
         iFirstRS485Address = iFirstRS485Address
         iPrev_RS485Address = iFirstRS485Address
         i = 0
+        iStop = -1
 
         Do
             CBS = F_SEL_RS485Address.ChkLstbxRS485Address.GetItemCheckState(i)

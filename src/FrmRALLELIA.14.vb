@@ -179,7 +179,7 @@ Partial Public Class FrmRALLELIA
             Tab_General_Click()
 
         Catch ex As Exception
-
+            MessageBox.Show("Error saving: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

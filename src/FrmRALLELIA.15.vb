@@ -221,7 +221,7 @@ Partial Public Class FrmRALLELIA
                         ' still reaches DoEvents.
                         GoTo Statistics_next
                     End If
-                    sR = sR3.Trim : Dim ii As Integer = 2
+                    sR3 = sR3.Trim : Dim ii As Integer = 2
                     ' Runs of spaces are collapsed to one space before each space becomes a tab.
                     ' For example, "12.3   45.6" becomes "12.3<tab>45.6", so
                     ' Do_Statistics_Test_Math gets one field per column.
@@ -294,6 +294,7 @@ Statistics_next:
                 Else
                 End If : G_Flag = False
             Catch ee As System.Exception
+                GlobalConsts.Add_to_ErrorLogFileName(sModule & " Do_G_Flag " & ee.Message)
             End Try
         End If
     End Sub

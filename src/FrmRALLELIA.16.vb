@@ -14,9 +14,11 @@ Partial Public Class FrmRALLELIA
         LstbxHistoryWgt.Items.Clear()
 
         ' CInt throws on non-numeric text. ReDim takes an upper bound, so the array gets
-        ' iMaxItemsLast+1 elements, and Preserve keeps the values that still fit.
+        ' iMaxItemsLast+1 elements, and Preserve keeps the values that still fit. The ring starts
+        ' again at slot 0, inside the new size.
         iMaxItemsLast = CInt(txtVolumeItems.Text)
         ReDim Preserve fHistoryWeight(iMaxItemsLast)
+        iYoungest_index = 0 : iOldest_index = 0
 
         'Initiate all Last_Summery' values:
         fSumPassLast = 0

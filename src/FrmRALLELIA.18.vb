@@ -34,8 +34,8 @@ Partial Public Class FrmRALLELIA
             Dim arrRRR() As String = sRRR.Split(splitChars)
             If arrRRR.Length <> 4 Then
             End If
-            ' The counter advances before the value is checked, so the item number counts every
-            ' call, numeric or not.
+            ' The counter advances before the value is checked and goes back for a reading that is
+            ' not a number, so it counts the readings stored.
             iCounterStatmath = iCounterStatmath + 1
             sValue = arrRRR(2)
             If IsNumeric2(sValue) Then
@@ -85,7 +85,7 @@ Partial Public Class FrmRALLELIA
                 SD_AverJacob = CType(Math.Sqrt(fAverJacobSum2), Single)
 
             Else
-
+                iCounterStatmath = iCounterStatmath - 1
             End If
             If iCounterStatmath <= 1 Then
             End If
@@ -334,7 +334,7 @@ Partial Public Class FrmRALLELIA
                 SD_AverJacob = CType(Math.Sqrt(fAverJacobSum2), Single)
 
             Else
-
+                iCounterStatmath2 = iCounterStatmath2 - 1
             End If
             If iCounterStatmath2 <= 1 Then
             End If

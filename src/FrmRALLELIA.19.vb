@@ -89,9 +89,10 @@ Partial Public Class FrmRALLELIA
 
             iPos = sValid_Version.IndexOf("ELRELIO-WIM/V")
             If iPos >= 0 Then
-                ' Positions 12 to 20 are scanned for the first NUL character, and the version is
-                ' cut there; with no NUL in that range the earlier value stands.
-                For iCursor As Integer = 12 To 20
+                ' Positions 12 to 20, as far as the text goes, are scanned for the first NUL
+                ' character, and the version is cut there; with no NUL in that range the earlier
+                ' value stands.
+                For iCursor As Integer = 12 To Math.Min(20, sValid_Version.Length - 1)
                     Dim sTmp As String = sValid_Version.Substring(iCursor, 1)
                     If Asc(sTmp) = 0 Then
                         sBoard_Version = sValid_Version.Substring(0, iCursor)
@@ -347,6 +348,7 @@ Partial Public Class FrmRALLELIA
             If Convert.ToInt32(LbLItemsTotalT.Text) > 0 Then btnClearTotalSummery.Enabled = True
             bResult = True
         Catch ex As Exception
+            If LogFL_N > 0 Then FileClose(LogFL_N)
             sErrMessage = ex.Message
             GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sFunctionName & " " & sErrMessage)
             bResult = False

@@ -712,8 +712,8 @@ Partial Public Class FrmRALLELIA
     Dim iUnderTimeBeforeOutputOff_Max As Integer = 100000
     Dim iUnderTimeBeforeOutputOff_min As Integer = 0
 
-    Dim iModeStartsByReSet_Max As Integer = 0
-    Dim iModeStartsByReSet_Min As Integer = 1
+    Dim iModeStartsByReSet_Max As Integer = 1
+    Dim iModeStartsByReSet_Min As Integer = 0
 
     Dim iNormalWgtDelay_Max As Integer = 100000
     Dim iNormalWgtDelay_min As Integer = 0

@@ -188,11 +188,10 @@ Partial Public Class FrmRALLELIA
 
             Case sdrSender.RS485address, sdrSender.Filter1, sdrSender.Filter2, sdrSender.Decimator, sdrSender.StaticWeightCalib
 
-                ' These placements use only this form's size, without Me.Top or Me.Left.
-                ' Log_File_Name below adds the form's own screen offset.
-                frmKeyBoard.Top = Me.Height - frmKeyBoard.Height
+                ' These placements, like Log_File_Name below, add the form's own screen offset.
+                frmKeyBoard.Top = Me.Top + Me.Height - frmKeyBoard.Height
 
-                frmKeyBoard.Left = Me.Width - frmKeyBoard.Width
+                frmKeyBoard.Left = Me.Left + Me.Width - frmKeyBoard.Width
 
             Case sdrSender.Sensitivity, sdrSender.BufferSize, sdrSender.ZeroMin, sdrSender.ZeroMax, sdrSender.AutoZero_TimeLimit
 
@@ -236,6 +235,7 @@ Partial Public Class FrmRALLELIA
 
                     TmpLeft = x_no_scale1 - frmKeyBoard.Width
                     If TmpLeft < 0 Then
+                        TmpLeft = 0
                     End If
                 Else
                     TmpLeft = x_no_scale1 + FraContainer_Width

@@ -100,6 +100,7 @@ Partial Public Class FrmRALLELIA
         ' This assignment overrides the numeric test above, so entries opened here always use the
         ' keyboard's non-numeric mode.
         Virt_keyBoard_Numeric = False
+        gsdrSender = sdrSender.Log_File_Name
         Show_VirtualKeyBoard(Sender, fraConteiner, Master_M_Form)
         frmKeyBoard.LbLValueName.Text = "Log File Name"
         frmKeyBoard.cmdNumber(14).Enabled = True

@@ -446,6 +446,7 @@ Partial Public Class FrmRALLELIA
             End If
 
         Catch ex As Exception
+            If reg_key IsNot Nothing Then reg_key.Close()
             Is_HisGraph_Installed = False
 
         End Try

@@ -655,6 +655,8 @@ TryLoop:
                 Else
                     ' this would only ever happen if the messagebox is altered to contain other choices
                 End If
+            Else
+                MessageBox.Show("Library file:" + sFileLibName + vbLf & vbCr + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
 
         End Try

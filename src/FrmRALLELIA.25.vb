@@ -370,7 +370,7 @@ Partial Public Class FrmRALLELIA
 			iRetVal = iRetVal + 1001
 		End If
 		If Not Is_BoardParam_As_LibParam(txtRS485address, Lbr_RS484Address, Brd_RS484Address) Then iRetVal = iRetVal + 1001
-		If Not Is_BoardParam_As_LibParam(chkAutoZeroAct, Lbr_Mode_Start_After_BoardReset, brd_Mode_Start_After_BoardReset) Then
+		If Not Is_BoardParam_As_LibParam(ChkmodeStartsByReSet, Lbr_Mode_Start_After_BoardReset, brd_Mode_Start_After_BoardReset) Then
 			Call ChkmodeStartsByReSet__Click()
 			ChkmodeStartsByReSet.Enabled = True
 			iRetVal = iRetVal + 1001

@@ -135,7 +135,7 @@ Partial Public Class FrmRALLELIA
     ''' </summary>
     Public Sub Do_ToolTip(ByRef Brd_Param As String, ByRef txt_box As Control)
         Brd_Param = txt_box.Text
-        toolTip1.SetToolTip(txtSP1, "Old value: " & Brd_Param)
+        toolTip1.SetToolTip(txt_box, "Old value: " & Brd_Param)
     End Sub
 
     Private Sub btnSaveToBoard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveToBoard.Click
@@ -477,6 +477,7 @@ Partial Public Class FrmRALLELIA
                 End If
             End If
         Catch ex
+            Add_to_ErrorLogFileName(sModule & " Write_ELRELIO_WIM_6 " & ex.Message)
             Debugger.Break()
         End Try
     End Sub
@@ -538,6 +539,7 @@ Partial Public Class FrmRALLELIA
                     MessageBox.Show("Product name default error.", "Attention!!!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Do_End_Application()
                 Else
+                    i = 0
                     Continue While
                 End If
             End If
@@ -716,6 +718,7 @@ Partial Public Class FrmRALLELIA
                 Return True
 
             Catch ex As Exception
+                m_CommPort.Close()
                 Return False
             End Try
 

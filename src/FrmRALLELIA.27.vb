@@ -328,7 +328,7 @@ Partial Public Class FrmRALLELIA
                 ' Appending a space changes the text, so the control's TextChanged handler runs
                 ' again. Only the first yellow control is handled.
                 ctrl.Text = ctrl.Text & " "
-                ctrl.Text.Trim()
+                ctrl.Text = ctrl.Text.Trim()
                 Delay(11)
                 Exit For
             End If

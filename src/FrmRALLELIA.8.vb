@@ -324,12 +324,13 @@ exit_from_if_2:
             Dim sDriverFileOriginal As String
             Dim k As Integer
 
-            ' 255-character buffer for the API call. It is cut at the first Chr(0). If there is
-            ' none, Substring throws, and the Catch leaves the function returning Nothing, which
-            ' the caller's Select Case sends to Case Else.
+            ' 255-character buffer for the API call, its size passed with it. It is cut at the
+            ' first Chr(0). If there is none, Substring throws, and the Catch leaves the function
+            ' returning Nothing, which the caller's Select Case sends to Case Else.
             For k = 1 To 255
                 sWindowsDirectory = sWindowsDirectory + "0"
             Next
+            iLen = sWindowsDirectory.Length
             GetWindowsDirectory(sWindowsDirectory, iLen)
             k = sWindowsDirectory.IndexOf(Chr(0))
             sWindowsDirectory = sWindowsDirectory.Substring(0, k)
@@ -829,6 +830,8 @@ Next_cyc:
 
         Catch ex As Exception
             iWrong_A2D_Counter = 4
+            lblErrMessage.Text = ex.Message : lblErrMessage.Visible = True
+            Application.DoEvents()
         End Try
 
     End Sub

@@ -123,12 +123,12 @@ Partial Public Class FrmRALLELIA
         sResponse = ""
 
         ' The command ID is the text between the first character and the first CR. "R23" + CR
-        ' gives "23"; IDs above 10 use their full length as j, and smaller IDs use j = 1.
+        ' gives "23"; IDs from 10 up use their full length as j, and smaller IDs use j = 1.
         Dim i_Pos As Integer = R_command.IndexOf(vbCr)
         If i_Pos >= 0 Then
             ELRELIO_Command_ID = R_command.Substring(1, i_Pos - 1)
         End If
-        If CInt(ELRELIO_Command_ID) > 10 Then
+        If CInt(ELRELIO_Command_ID) >= 10 Then
             j = 2
             j = ELRELIO_Command_ID.Length
 
@@ -145,10 +145,10 @@ Partial Public Class FrmRALLELIA
             p1 = sResponse.Length
 
 
-            ' Replies must start with the command ID. The value lies between the character after
-            ' the ID and the last CR: for "23" + CR + "150" + CR, j = 2 and p2 = 6, so
-            ' Substring(3, 3) gives "150".
-            If sResponse.Substring(0, j) = ELRELIO_Command_ID Then
+            ' Replies must start with the command ID and hold a CR after it. The value lies
+            ' between the character after the ID and the last CR: for "23" + CR + "150" + CR,
+            ' j = 2 and p2 = 6, so Substring(3, 3) gives "150". A short or empty reply is retried.
+            If sResponse.Length > j AndAlso sResponse.Substring(0, j) = ELRELIO_Command_ID AndAlso sResponse.LastIndexOf(vbCr) > j Then
 
                 p2 = sResponse.LastIndexOf(vbCr)
                 Dim szResTemp As String = sResponse.Substring(j + 1, p2 - 1 - j)
@@ -174,7 +174,7 @@ Partial Public Class FrmRALLELIA
                 Exit Do
             Else
                 ' On an ID mismatch the loop waits 100 ms and sends the same command again. A
-                ' reply containing "Cow" stops reading with a message.
+                ' reply containing "Cow" stops reading with a message; i counts the mismatches.
                 Threading.Thread.Sleep(100)
                 Application.DoEvents()
                 ii = sResponse.IndexOf("Cow")
@@ -182,11 +182,11 @@ Partial Public Class FrmRALLELIA
                     MessageBox.Show("Card is buzy in Cow-mode", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 Else
-                    ii = ii + 1
+                    i = i + 1
                 End If
 
 
-                If ii >= 10 Then
+                If i >= 10 Then
 
                     ' From Exit_From_XXX_mode, 1 means retry the command and 0 means end the
                     ' application. Any other result tries leaving Cow-mode next.
@@ -288,7 +288,7 @@ Partial Public Class FrmRALLELIA
 
             Catch ex As Exception
 
-
+                m_CommPort.Close()
                 Return False
             End Try
         Catch
@@ -374,7 +374,7 @@ Partial Public Class FrmRALLELIA
 
                 sbug = ex.Message
                 Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sbug)
-
+                m_CommPort.Close()
                 Return False
             End Try
         Catch ex As Exception

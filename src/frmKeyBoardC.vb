@@ -585,9 +585,9 @@ Public Class frmKeyBoardC
             ' Toggles the sign: any "-" anywhere is removed, otherwise one is prepended at the
             ' start.
             If sStringResult.IndexOf("-") >= 0 Then
-                'remove "-"
+                'remove "-"; a caret before it stays at the start
                 txtDigNumber.Text = sStringResult.Replace("-", "")
-                iPointer = iPointer - 1
+                If iPointer > 0 Then iPointer = iPointer - 1
                 iCurLen = iCurLen - 1
 
             Else
@@ -604,9 +604,9 @@ Public Class frmKeyBoardC
     End Sub
 
     Public Sub Do_Enter()
-        ' Any text that IsNumeric2 accepts takes this branch, whatever the sender. Only other text
-        ' reaches the material-name and log-file handling below.
-        If IsNumeric2(txtDigNumber.Text) Then
+        ' Any text that IsNumeric2 accepts takes this branch, unless it is a log-file name. Only
+        ' other text reaches the material-name and log-file handling below.
+        If IsNumeric2(txtDigNumber.Text) And gsdrSender <> GlobalConsts.sdrSender.Log_File_Name Then
             ' Set before Close, so the Closed handler does not restore the field colour.
             gVKB_User_clicked_Enter = True
             Select Case gsdrSender
@@ -905,8 +905,8 @@ Public Class frmKeyBoardC
             Next
 
             If Virt_keyBoard_Numeric Then
-                Dim tmp As Single = cmdNumber(ciMaxSizeArrBtn_Num).Top
-                Me.Height = CInt(15 * tmp)
+                Dim tmp As Single = cmdNumber(ciMaxSizeArrBtn_Num).Top + 2 * cmdNumber(ciMaxSizeArrBtn_Num).Height
+                Me.Height = CInt(tmp)
 
             Else
                 ' Text mode: 336 + 2 * 41 = 418.

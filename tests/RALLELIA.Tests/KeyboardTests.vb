@@ -34,19 +34,32 @@ Public Class KeyboardTests
             P.Click(P.Form.txtSP2)
             ProgramFixture.WaitFor(Function() P.Ui(Function() Flag_VirtualKeyBoard_is_Open), 5000)
             Assert.Equal(sdrSenderName(sdrSender.SP2), P.Ui(Function() frmKeyBoard.LbLValueName.Text))
-            ' Del over the old value, then 3 . 5 and Enter (button indexes of the numeric keys).
+            ' Del over the old value, then 3 . 5 (button indexes of the numeric keys).
             Dim keys As New List(Of Integer)(Enumerable.Repeat(13, sOld.Length))
-            keys.AddRange({3, 10, 5, 14})
+            keys.AddRange({3, 10, 5})
             For Each i As Integer In keys
                 P.Click(frmKeyBoard.cmdNumber(i))
             Next
+            ' Minus, Left to the start, minus again, and Enter.
+            For Each i As Integer In {15, 11, 11, 11, 11, 15}
+                P.Ui(Sub() frmKeyBoard.Number_Click(i))
+            Next
+            Assert.Equal("3.5", P.Ui(Function() frmKeyBoard.txtDigNumber.Text))
+            P.Click(frmKeyBoard.cmdNumber(14))
             ProgramFixture.WaitFor(Function() Not P.Ui(Function() Flag_VirtualKeyBoard_is_Open), 5000)
             Assert.Equal("3.5", P.Ui(Function() P.Form.txtSP2.Text))
             Assert.Equal(Color.LightGray, P.Ui(Function() P.Form.txtSP2.BackColor))
+            ' A log-file name of digits is kept as the name.
+            P.Run("Click_Text_Box_String", P.Form.txtLogFileName, P.Ui(Function() P.Form.txtLogFileName.Parent))
+            P.Ui(Sub() frmKeyBoard.txtDigNumber.Text = "12")
+            P.Ui(Sub() frmKeyBoard.Number_Click(14))
+            Assert.Equal("12", P.Ui(Function() gsFile_Name_from_VKB))
+            Assert.Equal("3.5", P.Ui(Function() P.Form.txtSP2.Text))
         Finally
             P.Ui(Sub()
                      If Flag_VirtualKeyBoard_is_Open Then frmKeyBoard.Close()
                      P.Form.txtSP2.Text = sOld
+                     gsFile_Name_from_VKB = ""
                  End Sub)
             P.Click(P.Form.ChkVirtualKeyBoard)
             SelectTab(P.Form.TabOperate)

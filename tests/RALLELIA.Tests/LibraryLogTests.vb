@@ -99,6 +99,10 @@ Public Class LibraryLogTests
                       ProgramFixture.WaitFor(Function() P.Ui(Function() P.Form.txtSP2.Text) = "2.500", 20000)
                       Assert.Equal("LoadMe", P.Ui(Function() P.Form.txtMaterial_Name.Text))
                       P.Run("UnDo_All_Changes")
+                      ' A file that cannot be written is reported.
+                      P.Shown("")
+                      P.Run("Save_CHW_Param_To_Library", Path.Combine(P.WorkDir, "NoFolder", "x.txt"), 0)
+                      Assert.True(P.Shown("NoFolder"))
                   End Sub)
     End Sub
 

@@ -130,6 +130,26 @@ Public Class OperateTests
         End Try
     End Sub
 
+    ' Readings 1.0, one that is not a number, 2.0: the mean is 1.5 over two items, in both the
+    ' Statistics run and the one beside Operate.
+    <Fact>
+    Public Sub Statistics_leave_out_a_reading_that_is_not_a_number()
+        SetUp(P.Form.TabCalibration)
+        Try
+            For Each s As String In {"1.0", "x", "2.0"}
+                P.Run("Do_Statistics_Test_Math", "1" & vbTab & "0" & vbTab & s & vbTab & "00010000")
+            Next
+            Assert.Equal({"Item #2", "1.50"}, {Text(P.Form.LbLCounterStatistiics), Text(P.Form.LbLAverJacobAver)})
+            For Each s As String In {"1.0", "x", "2.0"}
+                P.Run("Do_Statistics_Test2_Math", s)
+            Next
+            Assert.Equal(1.5F, CSng(P.Field("fAverJacobAver")))
+        Finally
+            P.Run("Init_Statistics")
+            TearDown()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Manual_static_weight_keeps_the_typed_weight()
         SetUp(P.Form.TabCalibration)
@@ -259,8 +279,18 @@ Public Class OperateTests
             WaitText(P.Form.LbLItemsPassLast, "0")
             Assert.Equal(0, P.Ui(Function() P.Form.LstbxHistory.Items.Count))
             Assert.Equal("1", Text(P.Form.LbLItemsTotalT))
+            ' Three more items, then the volume lowered to 1 and the last summary cleared: the
+            ' next item goes into the smaller history.
+            File.WriteAllText(P.ScaleFile, "1.0" & vbLf & "1.0" & vbLf & "1.0" & vbLf)
+            WaitText(P.Form.LbLItemsTotalT, "4")
+            StopAll()
+            P.Ui(Sub() P.Form.txtVolumeItems.Text = "1")
+            P.Run("Init_Last_Summery")
+            P.Run("Do_History_Weight")
         Finally
             TearDown()
+            P.Run("UnDo_All_Changes")
+            P.Run("Init_Last_Summery")
         End Try
     End Sub
 

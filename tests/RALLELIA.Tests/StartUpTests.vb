@@ -1,4 +1,6 @@
 Imports System.IO
+Imports System.Windows.Forms
+Imports CommunicationGlobals
 Imports Xunit
 
 <Collection("Program")>
@@ -32,5 +34,26 @@ Public Class StartUpTests
         Assert.False(CBool(P.Run("Is_ELRELIO_Port", 7)))
         Assert.True(P.Shown("Could not open 7 port"))
         Assert.True(CBool(P.Run("Is_ELRELIO_Port", 5)))
+    End Sub
+
+    ' The first address (1) is not ticked in the address list: no menu item is marked active.
+    <Fact>
+    Public Sub Address_menu_marks_the_first_address_only_when_it_is_listed()
+        Dim iOld As Integer = iFirstRS485Address
+        Try
+            P.Ui(Sub()
+                     For k As Integer = 0 To 63
+                         F_SEL_RS485Address.ChkLstbxRS485Address.SetItemChecked(k, k = 1)
+                     Next
+                     iFirstRS485Address = 1
+                 End Sub)
+            P.Run("CreateItemsForConMenu")
+            Dim items As MenuItem() = P.Ui(Function() P.Form.ContextMenuSelectAddress.MenuItems.Cast(Of MenuItem)().ToArray())
+            Assert.Equal({"RS485->2"}, items.Select(Function(m) m.Text))
+            Assert.True(items(0).Enabled AndAlso Not items(0).Checked)
+        Finally
+            P.Ui(Sub() P.Form.ContextMenuSelectAddress.MenuItems.Clear())
+            iFirstRS485Address = iOld
+        End Try
     End Sub
 End Class
