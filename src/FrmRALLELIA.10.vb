@@ -328,10 +328,10 @@ Partial Public Class FrmRALLELIA
                 sMsg = ""
                 iMaxCounter = 6000
             Case "Fill-mode"
-                iMaxCounter = ciReadAfterSave_Max
+                iMaxCounter = 5000
                 sMsg = ""
             Case "Liw-mode"
-                iMaxCounter = ciReadAfterSave_Max
+                iMaxCounter = 5000
                 sMsg = ""
             Case "Catch-mode", "Sort-mode"
                 sMsg = ""
@@ -360,7 +360,7 @@ Partial Public Class FrmRALLELIA
                 sDLGmsg = "Board is busy in " & XXX_mode & "." & vbLf & vbCr & "Do you want to exit from " & XXX_mode & "?" & vbCrLf & sMsg & vbCrLf & sExit
                 Show_Invalid_Version("ELRELIO-WIM in " & XXX_mode)
             End If
-            Dim response1 As DialogResult = MessageBox.Show(sDLGmsg, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, CType(ciFilter_Max, MessageBoxDefaultButton))
+            Dim response1 As DialogResult = MessageBox.Show(sDLGmsg, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
             Me.Refresh()
 
             If response1 = DialogResult.Yes Then 'Yes
@@ -395,7 +395,7 @@ Partial Public Class FrmRALLELIA
                         End If
 
                         System.Threading.Thread.Sleep(iSleep1)
-                        iRead = m_CommPort.ReadCOM(ci_MaxItemsLastGraph)
+                        iRead = m_CommPort.ReadCOM(50)
                         System.Threading.Thread.Sleep(150)
                         If iRead > 0 Then
                             s = m_CommPort.InputStreamString
@@ -432,7 +432,7 @@ Partial Public Class FrmRALLELIA
                         m_CommPort.WriteCOM("x")
                         System.Threading.Thread.Sleep(iSleep1)
                         Try
-                            iRead = m_CommPort.ReadCOM(ci_MaxItemsLastGraph)
+                            iRead = m_CommPort.ReadCOM(50)
                         Catch exp1 As Exception
                             ' A failed read counts as no reply.
                             iRead = 0
@@ -636,7 +636,7 @@ Partial Public Class FrmRALLELIA
             iBaudRateCur = 115200
             If OpenPort(port, iBaudRateCur) Then
                 m_CommPort.Port = port
-                m_CommPort.ReadCOM(ci_MaxItemsLastGraph)
+                m_CommPort.ReadCOM(50)
                 System.Threading.Thread.Sleep(30)
                 FirstELRELIO_WIM_response = m_CommPort.InputStreamString
                 If FirstELRELIO_WIM_response <> "" Then

@@ -90,11 +90,11 @@ Partial Public Class FrmRALLELIA
                 Loop Until j > 64
 
                 Try
-                    Delay(iLimitStaticWeightTime)
+                    Delay(2000)
 
                     iFuncStep = 4
 
-                    iReadCount = (m_CommPort.ReadCOM(ci_MaxItemsLastGraph))
+                    iReadCount = (m_CommPort.ReadCOM(50))
 
                     iFuncStep = 5
                     InpStr = GlobalConsts.m_CommPort.InputStreamString
@@ -580,9 +580,9 @@ Partial Public Class FrmRALLELIA
         iWriteFormat = 10
 
 
-        Me.Read_ELRELIO_WIM_TXTBOX(23, Me.txtFilter1, Me.iFilter1, cD_CowSamplingRate, "0")
-        Me.Read_ELRELIO_WIM_TXTBOX(24, Me.txtFilter2, Me.iFilter2, cD_CowSamplingRate, "0")
-        Me.Read_ELRELIO_WIM_TXTBOX(c_i7_Gain, Me.txtDecimator, Me.iDecimator, cD_CowSamplingRate, "0")
+        Me.Read_ELRELIO_WIM_TXTBOX(23, Me.txtFilter1, Me.iFilter1, "50", "0")
+        Me.Read_ELRELIO_WIM_TXTBOX(24, Me.txtFilter2, Me.iFilter2, "50", "0")
+        Me.Read_ELRELIO_WIM_TXTBOX(25, Me.txtDecimator, Me.iDecimator, "50", "0")
 
         Me.lblDecimator_Text = "Decimator:"
         Me.lblDecimatorD_Text = CStr(Me.iDecimator)

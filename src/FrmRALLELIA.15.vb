@@ -67,7 +67,7 @@ Partial Public Class FrmRALLELIA
             toolTip1.SetToolTip(btnSuspendResume, "Make sure that the board is not busy by another application!")
             ' Border blinking runs on three timers: after 8000 ms since the busy message appeared
             ' the label is hidden; every 4000 ms the border is cleared and both blink timers
-            ' restart; between those, the border comes back once iLimitStaticWeightTime ms have
+            ' restart; between those, the border comes back once 2000 ms have
             ' passed since the last reset.
             If (GetTickCount() - LbLWork2_is_Visible_Start_time) > 8000 Then
                 LBLWork2.Visible = False
@@ -75,7 +75,7 @@ Partial Public Class FrmRALLELIA
                 If (GetTickCount() - LbLWork2_is_Visible_Start_time2) > 4000 Then
                     LBLWork2.BorderStyle = BorderStyle.None : LbLWork2_is_Visible_Start_time1 = GetTickCount() : LbLWork2_is_Visible_Start_time2 = LbLWork2_is_Visible_Start_time1
                 Else
-                    If (GetTickCount() - LbLWork2_is_Visible_Start_time1) > iLimitStaticWeightTime Then
+                    If (GetTickCount() - LbLWork2_is_Visible_Start_time1) > 2000 Then
                         LBLWork2.BorderStyle = BorderStyle.FixedSingle : LbLWork2_is_Visible_Start_time1 = GetTickCount()
                     End If
                 End If
@@ -162,7 +162,7 @@ Partial Public Class FrmRALLELIA
             Data1_are_changed_Flag = False
             ChkmodeStartsByReSet.BackColor = Me.BackColor
         End If
-        Delay(ciDecimatorMax) : Are_data_changed(1)
+        Delay(1000) : Are_data_changed(1)
     End Sub
     Private Sub txtVolumeItems_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVolumeItems.TextChanged
         Txt_box_Changed(sender, iVolumeItems_min, iVolumeItems_Max, iVolumeItems) : Do_TimeFormat_ms_Test(sender, "0")
@@ -288,9 +288,9 @@ Statistics_next:
                 ' sends nothing.
                 If nResGet = 0 Then
                     m_CommPort.WriteCOM("G")
-                    Delay(ci_MaxItemsLastGraph)
+                    Delay(50)
                 ElseIf nResGet = 1 Then
-                    m_CommPort.WriteCOM("G") : Delay(ci_MaxItemsLastGraph)
+                    m_CommPort.WriteCOM("G") : Delay(50)
                 Else
                 End If : G_Flag = False
             Catch ee As System.Exception
@@ -330,7 +330,7 @@ Statistics_next:
                     ' 999999 and the yellow-green colour show the READY state. Green follows only
                     ' after the board confirms immediate results are off.
                     If sR3.IndexOf("READY") >= 0 Then : m_CommPort.ClearInputBuffer() : DLEDResultWeight.Text = "999999"
-                        GrResultWeight.BackColor = Color.GreenYellow : GrResultWeight.Refresh() : Delay(iLimitStaticWeightTime)
+                        GrResultWeight.BackColor = Color.GreenYellow : GrResultWeight.Refresh() : Delay(2000)
                     Else : sRes = "sR = PW=" & sR3 : GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sModuleFunction & " " & sRes)
                     End If
                     ik = Do_GetResultsimmediately(False)

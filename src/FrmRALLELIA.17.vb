@@ -271,11 +271,11 @@ Partial Public Class FrmRALLELIA
     Public Sub Do_Flash_FailError()
         Dim I As Int32
 
-        If iCHW_ErrorCode = cASetpoint3 Then
+        If iCHW_ErrorCode = 503 Then
             I = GetTickCount()
             ' For the setpoint error the label blinks: red while the tick count modulo
-            ' ciDecimatorMax is under 500, gray otherwise. Any other error shows steady red.
-            If I Mod ciDecimatorMax < 500 Then
+            ' 1000 is under 500, gray otherwise. Any other error shows steady red.
+            If I Mod 1000 < 500 Then
                 LbLPcentFailLast.BackColor = Color.Red
             Else
                 LbLPcentFailLast.BackColor = Color.Gray
@@ -287,15 +287,15 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Public Sub Do_Vibration_FailError(ByVal i_OperateCounter As Int32)
-        If iCHW_ErrorCode <> cASetpoint3 Then
-            If iCHW_ErrorCode = cASensorEndDelay Then
+        If iCHW_ErrorCode <> 503 Then
+            If iCHW_ErrorCode = 529 Then
                 lblErrMessage.Text = csInitial_WGT_is_OUT_AutoZero
                 lblErrMessage.Visible = True
             Else
                 ' An auto-name log message is left as it is. Other text is cleared only once
-                ' Timer_counter passes ci_MaxItemsLastGraph.
+                ' Timer_counter passes 50.
                 If lblErrMessage.Text = LogChW_Auto_Name_Message Then
-                ElseIf Timer_counter > ci_MaxItemsLastGraph Then
+                ElseIf Timer_counter > 50 Then
                     lblErrMessage.Text = ""
                     lblErrMessage.Visible = False
                 Else
@@ -560,7 +560,7 @@ Partial Public Class FrmRALLELIA
             ' this command.
             m_CommPort.ClearInputBuffer()
             m_CommPort.WriteCOM(sYy)
-            Delay(ci_MaxItemsLastGraph)
+            Delay(50)
 
             iZZ = m_CommPort.ReadCOM(3)
             If iZZ > 0 Then

@@ -119,13 +119,13 @@ Partial Public Class FrmRALLELIA
         ' was typed.
         Read_ELRELIO_WIM_TXTBOX(cACorrectionFactor, txtCorrectionFactor, fCorrectionFactor, cDCorrectionFactor, "0.0000")
         fBoardCorrFactor = fCorrectionFactor
-        GlobalConsts.Delay(ciDecimatorMax)
+        GlobalConsts.Delay(1000)
         btnOKCorrectionFactor.BackColor = SystemColors.Control
         LbLCorrectionFactorCalib.BackColor = SystemColors.Control
         btnOKCorrectionFactor.Enabled = False
         lblErrMessage.Text = "Correction Factor has been already saved to board."
         lblErrMessage.Refresh()
-        GlobalConsts.Delay(ciDecimatorMax)
+        GlobalConsts.Delay(1000)
 
 
         ' Statistics are stopped before the port is closed and reopened at the current baud rate
@@ -209,7 +209,7 @@ Partial Public Class FrmRALLELIA
         End If
         LogDataFileMessage &= "Do you want to proceed?" & vbLf & vbCr
         LogDataFileMessage &= vbLf & vbCr
-        ReturnValue = MessageBox.Show(LogDataFileMessage, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, CType(ciFilter_Max, MessageBoxDefaultButton))
+        ReturnValue = MessageBox.Show(LogDataFileMessage, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
         If ReturnValue = DialogResult.Yes Then
             Return True
@@ -219,7 +219,7 @@ Partial Public Class FrmRALLELIA
     End Function
 
     Private Function Are_you_sure_ToClear(ByVal sClearString As String) As Boolean
-        Dim ReturnValue As DialogResult = MessageBox.Show("Are you sure you want to clear " & sClearString, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, CType(ciFilter_Max, MessageBoxDefaultButton))
+        Dim ReturnValue As DialogResult = MessageBox.Show("Are you sure you want to clear " & sClearString, "Attention!!!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         If ReturnValue = DialogResult.Yes Then
             Return True
         Else
@@ -433,9 +433,9 @@ Partial Public Class FrmRALLELIA
         iStartTick = GlobalConsts.GetTickCount()
         Dim iLastFlashTick As Integer = GlobalConsts.GetTickCount()
         ' This busy-waits with DoEvents so the UI stays responsive, shifting the message 2 px each
-        ' ciApplStatusGeneral ms, and then clears and hides it.
+        ' 300 ms, and then clears and hides it.
         Do Until GlobalConsts.GetTickCount() - iStartTick > Delay_ms
-            If GlobalConsts.GetTickCount() - iLastFlashTick > ciApplStatusGeneral Then
+            If GlobalConsts.GetTickCount() - iLastFlashTick > 300 Then
                 iFlashCount += 1
                 If iFlashCount Mod 2 = 0 Then
                     lblErrMessage.Left += 2

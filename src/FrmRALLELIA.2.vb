@@ -255,7 +255,7 @@ Partial Public Class FrmRALLELIA
     'iProgressBAR_Save_Delay and iTime_SavetoBoard 
     'used in Progress Bar when save parameters to board 
     '*************************************************
-    Dim iProgressBAR_Save_Delay As Integer = ci_MaxItemsLastGraph
+    Dim iProgressBAR_Save_Delay As Integer = 50
     ''' <summary>
     ''' 121 entries, indexes 0 to 120.
     ''' </summary>
@@ -516,11 +516,7 @@ Partial Public Class FrmRALLELIA
 
     Dim RealMaxNumberOfPorts As Integer = 255
 
-    ''' <summary>
-    ''' An upper bound of ciFilter_Max - 1 gives exactly ciFilter_Max entries, indexes 0 to
-    ''' ciFilter_Max - 1.
-    ''' </summary>
-    Dim Serial_Number(ciFilter_Max - 1) As String
+    Dim Serial_Number(255) As String
 
 
     Dim PortType As String = "COM"
@@ -619,7 +615,7 @@ Partial Public Class FrmRALLELIA
     '*****************************************************
 
     Dim i_AutoZero_TimeLimit_Min As Integer = 2
-    Dim i_Autozero_TimeLimit_Max As Integer = ciDecimatorMax
+    Dim i_Autozero_TimeLimit_Max As Integer = 1000
 
     Dim f_AutoZeroMin_Min As Single = -1000.0
     Dim f_AutoZeroMin_Max As Single = 0.0

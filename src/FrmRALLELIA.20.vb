@@ -306,7 +306,7 @@ Partial Public Class FrmRALLELIA
             frmKeyBoard.LbLValueName.Text = sdrSenderName(gsdrSender)
         End If
 
-        frmKeyBoard.txtDigNumber.SelectionStart = ciDecimatorMax
+        frmKeyBoard.txtDigNumber.SelectionStart = 1000
 
 
     End Sub

@@ -82,7 +82,7 @@ Partial Public Class FrmRALLELIA
 
         sdrSenderName(24) = GrAutoZero.Text & " / " & Me.LbLZeroMax.Text
         sdrSenderName(23) = GrAutoZero.Text & " / " & Me.LbLZeroMin.Text
-        sdrSenderName(c_i7_Gain) = GrAutoZero.Text & " / " & Me.LbLAutoTare_TimeLimit.Text
+        sdrSenderName(25) = GrAutoZero.Text & " / " & Me.LbLAutoTare_TimeLimit.Text
         sdrSenderName(26) = GrCommunication.Text & " / " & Me.LbLRS485_address.Text
 
         sdrSenderName(30) = GrCorrectionFactor.Text & " / " & Me.LbLStaticWeightCalib.Text

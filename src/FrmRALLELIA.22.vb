@@ -216,7 +216,7 @@ Partial Public Class FrmRALLELIA
                             Resp = Glob_sR4Graph.Length - 1
                             ' An oversized buffer is only logged; processing goes on with all
                             ' lines.
-                            If Resp > ciDecimatorMax Then
+                            If Resp > 1000 Then
                                 sError = "Glob_sR4GraphSize > 1000"
                                 Add_to_ErrorLogFileName(sModule & " " & sFuncName & " " & sError)
                             End If

@@ -34,7 +34,7 @@ Partial Public Class FrmRALLELIA
                 Init_Tab_OperatorParameters()
                 ' Both branches stop operation; the difference count only decides which parameters
                 ' tab is shown.
-                If LibraryParamDif < ciDecimatorMax Then
+                If LibraryParamDif < 1000 Then
                     TbC_CHW_Parameters.SelectedIndex = 1
                     StopOperate()
                 Else
@@ -85,7 +85,7 @@ Partial Public Class FrmRALLELIA
                                            vbLf & vbCr & "* click 'Undo All Changes' in order to ignore Library File's parameters and consider board's values. The Library File's parameters will remain non-identical to board's ones."
                         MessageBox.Show(MessageToShow, "Attention!!!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         Init_Tab_OperatorParameters()
-                        If LibraryParamDif < ciDecimatorMax Then
+                        If LibraryParamDif < 1000 Then
                             TbC_CHW_Parameters.SelectedIndex = 1
                             StopOperate()
                         Else
@@ -218,7 +218,7 @@ Partial Public Class FrmRALLELIA
     End Function
 
     ''' <summary>
-    ''' Sends "x" and reads up to c_i7_Gain characters. A full c_i7_Gain-length reply counts as a
+    ''' Sends "x" and reads up to 25 characters. A full 25-character reply counts as a
     ''' failure and is retried after 22 ms. The fifth such reply ends the process through End, which
     ''' skips the form's closing events. A shorter non-empty reply returns True. No reply, or an
     ''' exception, returns False without any retry.
@@ -235,10 +235,10 @@ Partial Public Class FrmRALLELIA
             m_CommPort.WriteCOM("x")
             Delay(11)
             Try
-                InCharInt = m_CommPort.ReadCOM(c_i7_Gain)
+                InCharInt = m_CommPort.ReadCOM(25)
                 If InCharInt > 0 Then
                     sInChar = m_CommPort.InputStreamString
-                    If InCharInt = c_i7_Gain Then
+                    If InCharInt = 25 Then
                         errNum = errNum + 1
                         If errNum < 5 Then
                             Delay(22)
@@ -579,7 +579,7 @@ Partial Public Class FrmRALLELIA
         End If
         While True
             sResponse = ""
-            If Get_Response_From_ELRELIO(R_command, c_i7_Gain, sResponse) = True Then
+            If Get_Response_From_ELRELIO(R_command, 25, sResponse) = True Then
                 i = sResponse.Length
                 If StrComp(sResponse.Substring(0, iCommandNumberLen), R_command_number) = 0 Then
                     k = sResponse.LastIndexOf(vbCr)

@@ -62,7 +62,7 @@ Partial Public Class FrmRALLELIA
         Me.GrStatistics.Controls.Add(Me.LbLWgt_is_Lower)
         Me.GrStatistics.Controls.Add(Me.LbLWgt_is_Normal)
         Me.GrStatistics.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(177, Byte))
-        Me.GrStatistics.Location = New System.Drawing.Point(494, ciFilter_Max)
+        Me.GrStatistics.Location = New System.Drawing.Point(494, 256)
         Me.GrStatistics.Name = "GrStatistics"
         Me.GrStatistics.Size = New System.Drawing.Size(184, 144)
         Me.GrStatistics.TabIndex = 154
@@ -75,7 +75,7 @@ Partial Public Class FrmRALLELIA
         Me.txtWgt_is_Lower.Location = New System.Drawing.Point(128, 80)
         Me.txtWgt_is_Lower.Name = "txtWgt_is_Lower"
         Me.txtWgt_is_Lower.Size = New System.Drawing.Size(40, 20)
-        Me.txtWgt_is_Lower.TabIndex = ciFlag_Min_Reject_EUSTD
+        Me.txtWgt_is_Lower.TabIndex = 111
         Me.txtWgt_is_Lower.Text = "4"
         '
         'txtWgt_is_Upper
@@ -165,7 +165,7 @@ Partial Public Class FrmRALLELIA
         Me.TbC_CHW_Parameters.Controls.Add(Me.TabGeneral)
         Me.TbC_CHW_Parameters.Controls.Add(Me.TabCalibration)
         Me.TbC_CHW_Parameters.HotTrack = True
-        Me.TbC_CHW_Parameters.ItemSize = New System.Drawing.Size(ci_MaxItemsLastGraph, 18)
+        Me.TbC_CHW_Parameters.ItemSize = New System.Drawing.Size(50, 18)
         Me.TbC_CHW_Parameters.Location = New System.Drawing.Point(4, 122)
         Me.TbC_CHW_Parameters.Name = "TbC_CHW_Parameters"
         Me.TbC_CHW_Parameters.SelectedIndex = 0
@@ -218,7 +218,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLProductNameOperate.ForeColor = System.Drawing.SystemColors.ControlLightLight
         Me.LbLProductNameOperate.Location = New System.Drawing.Point(10, 15)
         Me.LbLProductNameOperate.Name = "LbLProductNameOperate"
-        Me.LbLProductNameOperate.Size = New System.Drawing.Size(cAPreSensorIgnoreTime, 20)
+        Me.LbLProductNameOperate.Size = New System.Drawing.Size(526, 20)
         Me.LbLProductNameOperate.TabIndex = 9
         Me.LbLProductNameOperate.Text = "0"
         Me.LbLProductNameOperate.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -271,7 +271,7 @@ Partial Public Class FrmRALLELIA
         Me.GrInputs.Location = New System.Drawing.Point(5, 293)
         Me.GrInputs.Name = "GrInputs"
         Me.GrInputs.Size = New System.Drawing.Size(188, 43)
-        Me.GrInputs.TabIndex = GrGraph_Height_Check
+        Me.GrInputs.TabIndex = 170
         Me.GrInputs.TabStop = False
         Me.GrInputs.Text = "Inputs"
         '
@@ -360,7 +360,7 @@ Partial Public Class FrmRALLELIA
         Me.GrErrors.Location = New System.Drawing.Point(670, 49)
         Me.GrErrors.Name = "GrErrors"
         Me.GrErrors.Size = New System.Drawing.Size(72, 70)
-        Me.GrErrors.TabIndex = GrGraph_Top_Check
+        Me.GrErrors.TabIndex = 166
         Me.GrErrors.TabStop = False
         Me.GrErrors.Text = "Errors"
         '
@@ -429,7 +429,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLTotalCapLT.Location = New System.Drawing.Point(12, 120)
         Me.LbLTotalCapLT.Name = "LbLTotalCapLT"
         Me.LbLTotalCapLT.Size = New System.Drawing.Size(43, 15)
-        Me.LbLTotalCapLT.TabIndex = c_i7_Gain
+        Me.LbLTotalCapLT.TabIndex = 25
         Me.LbLTotalCapLT.Text = "Total:"
         '
         'LbLAverageTotalT
@@ -474,7 +474,7 @@ Partial Public Class FrmRALLELIA
         'LbLUnderCapLT
         '
         Me.LbLUnderCapLT.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.LbLUnderCapLT.Location = New System.Drawing.Point(17, ciApplStatusOperateStart)
+        Me.LbLUnderCapLT.Location = New System.Drawing.Point(17, 101)
         Me.LbLUnderCapLT.Name = "LbLUnderCapLT"
         Me.LbLUnderCapLT.Size = New System.Drawing.Size(38, 15)
         Me.LbLUnderCapLT.TabIndex = 21
@@ -486,7 +486,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLAverageUnderT.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.LbLAverageUnderT.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLAverageUnderT.ForeColor = System.Drawing.SystemColors.HighlightText
-        Me.LbLAverageUnderT.Location = New System.Drawing.Point(138, ciApplStatusOperateStart)
+        Me.LbLAverageUnderT.Location = New System.Drawing.Point(138, 101)
         Me.LbLAverageUnderT.Name = "LbLAverageUnderT"
         Me.LbLAverageUnderT.Size = New System.Drawing.Size(60, 15)
         Me.LbLAverageUnderT.TabIndex = 20
@@ -498,7 +498,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLPcentUnderT.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.LbLPcentUnderT.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLPcentUnderT.ForeColor = System.Drawing.SystemColors.HighlightText
-        Me.LbLPcentUnderT.Location = New System.Drawing.Point(100, ciApplStatusOperateStart)
+        Me.LbLPcentUnderT.Location = New System.Drawing.Point(100, 101)
         Me.LbLPcentUnderT.Name = "LbLPcentUnderT"
         Me.LbLPcentUnderT.Size = New System.Drawing.Size(33, 15)
         Me.LbLPcentUnderT.TabIndex = 19
@@ -511,7 +511,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLItemsUnderT.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.LbLItemsUnderT.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLItemsUnderT.ForeColor = System.Drawing.SystemColors.HighlightText
-        Me.LbLItemsUnderT.Location = New System.Drawing.Point(61, ciApplStatusOperateStart)
+        Me.LbLItemsUnderT.Location = New System.Drawing.Point(61, 101)
         Me.LbLItemsUnderT.Name = "LbLItemsUnderT"
         Me.LbLItemsUnderT.Size = New System.Drawing.Size(35, 15)
         Me.LbLItemsUnderT.TabIndex = 18

@@ -470,7 +470,7 @@ Partial Class FrmRALLELIA
         'LbLRS485_address
         '
         Me.LbLRS485_address.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.LbLRS485_address.Location = New System.Drawing.Point(23, ciFlag_Min_Reject_EUSTD)
+        Me.LbLRS485_address.Location = New System.Drawing.Point(23, 111)
         Me.LbLRS485_address.Name = "LbLRS485_address"
         Me.LbLRS485_address.Size = New System.Drawing.Size(124, 16)
         Me.LbLRS485_address.TabIndex = 165
@@ -495,7 +495,7 @@ Partial Class FrmRALLELIA
         Me.txtRS485address.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.txtRS485address.Location = New System.Drawing.Point(153, 106)
         Me.txtRS485address.Name = "txtRS485address"
-        Me.txtRS485address.Size = New System.Drawing.Size(c_i7_Gain, 22)
+        Me.txtRS485address.Size = New System.Drawing.Size(25, 22)
         Me.txtRS485address.TabIndex = 129
         Me.txtRS485address.Text = "12"
         '
@@ -602,7 +602,7 @@ Partial Class FrmRALLELIA
         Me.txtAutoZero_TimeLimit.Location = New System.Drawing.Point(73, 84)
         Me.txtAutoZero_TimeLimit.Name = "txtAutoZero_TimeLimit"
         Me.txtAutoZero_TimeLimit.Size = New System.Drawing.Size(40, 20)
-        Me.txtAutoZero_TimeLimit.TabIndex = ciFlag_Min_Reject_EUSTD
+        Me.txtAutoZero_TimeLimit.TabIndex = 111
         Me.txtAutoZero_TimeLimit.Text = "4"
         '
         'txtZeroMax
@@ -631,7 +631,7 @@ Partial Class FrmRALLELIA
         Me.LbLUnit_AutoTare_TimeLimit.Location = New System.Drawing.Point(118, 90)
         Me.LbLUnit_AutoTare_TimeLimit.Name = "LbLUnit_AutoTare_TimeLimit"
         Me.LbLUnit_AutoTare_TimeLimit.Size = New System.Drawing.Size(32, 14)
-        Me.LbLUnit_AutoTare_TimeLimit.TabIndex = ciApplStatusOperateStop
+        Me.LbLUnit_AutoTare_TimeLimit.TabIndex = 102
         Me.LbLUnit_AutoTare_TimeLimit.Text = "sec."
         Me.LbLUnit_AutoTare_TimeLimit.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
@@ -641,7 +641,7 @@ Partial Class FrmRALLELIA
         Me.LbLUnit_TareMin.Location = New System.Drawing.Point(118, 62)
         Me.LbLUnit_TareMin.Name = "LbLUnit_TareMin"
         Me.LbLUnit_TareMin.Size = New System.Drawing.Size(30, 16)
-        Me.LbLUnit_TareMin.TabIndex = ciApplStatusOperateStart
+        Me.LbLUnit_TareMin.TabIndex = 101
         Me.LbLUnit_TareMin.Text = "kg"
         Me.LbLUnit_TareMin.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
@@ -693,7 +693,7 @@ Partial Class FrmRALLELIA
         Me.btnSaveToBoard.HighlightColor = System.Drawing.Color.LightSteelBlue
         Me.btnSaveToBoard.Location = New System.Drawing.Point(272, 12)
         Me.btnSaveToBoard.Name = "btnSaveToBoard"
-        Me.btnSaveToBoard.Size = New System.Drawing.Size(114, ciApplStatusOperateStop)
+        Me.btnSaveToBoard.Size = New System.Drawing.Size(114, 102)
         Me.btnSaveToBoard.TabIndex = 142
         Me.btnSaveToBoard.Text = "Save to             Board"
         '
@@ -737,7 +737,7 @@ Partial Class FrmRALLELIA
         '
         Me.txtFilter1.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.txtFilter1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.txtFilter1.Location = New System.Drawing.Point(83, c_i7_Gain)
+        Me.txtFilter1.Location = New System.Drawing.Point(83, 25)
         Me.txtFilter1.Name = "txtFilter1"
         Me.txtFilter1.Size = New System.Drawing.Size(48, 22)
         Me.txtFilter1.TabIndex = 107
@@ -759,7 +759,7 @@ Partial Class FrmRALLELIA
         Me.LbLDecimator.Location = New System.Drawing.Point(8, 84)
         Me.LbLDecimator.Name = "LbLDecimator"
         Me.LbLDecimator.Size = New System.Drawing.Size(65, 16)
-        Me.LbLDecimator.TabIndex = ciApplStatusOperateStart
+        Me.LbLDecimator.TabIndex = 101
         Me.LbLDecimator.Text = "Decimator"
         Me.LbLDecimator.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
@@ -778,7 +778,7 @@ Partial Class FrmRALLELIA
         Me.lblErrMessage.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.lblErrMessage.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblErrMessage.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(177, Byte))
-        Me.lblErrMessage.Location = New System.Drawing.Point(42, cASensorPolarityIndex)
+        Me.lblErrMessage.Location = New System.Drawing.Point(42, 528)
         Me.lblErrMessage.Name = "lblErrMessage"
         Me.lblErrMessage.Size = New System.Drawing.Size(716, 19)
         Me.lblErrMessage.TabIndex = 147
@@ -788,7 +788,7 @@ Partial Class FrmRALLELIA
         'ProgressBar1
         '
         Me.ProgressBar1.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.ProgressBar1.Location = New System.Drawing.Point(40, cAVolumeItems)
+        Me.ProgressBar1.Location = New System.Drawing.Point(40, 522)
         Me.ProgressBar1.Name = "ProgressBar1"
         Me.ProgressBar1.Size = New System.Drawing.Size(718, 14)
         Me.ProgressBar1.Step = 1

@@ -15,7 +15,7 @@ Partial Public Class FrmRALLELIA
         Me.LBLWork2.ForeColor = System.Drawing.Color.Red
         Me.LBLWork2.Location = New System.Drawing.Point(662, 288)
         Me.LBLWork2.Name = "LBLWork2"
-        Me.LBLWork2.Size = New System.Drawing.Size(ci_MaxItemsLastGraph, 23)
+        Me.LBLWork2.Size = New System.Drawing.Size(50, 23)
         Me.LBLWork2.TabIndex = 162
         Me.LBLWork2.Text = "Work2"
         Me.LBLWork2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -179,7 +179,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLAdvanced.Location = New System.Drawing.Point(520, 20)
         Me.LbLAdvanced.Name = "LbLAdvanced"
         Me.LbLAdvanced.Size = New System.Drawing.Size(188, 168)
-        Me.LbLAdvanced.TabIndex = GrGraph_Height_Check
+        Me.LbLAdvanced.TabIndex = 170
         Me.LbLAdvanced.Text = "IMS advanced"
         Me.LbLAdvanced.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.LbLAdvanced.Visible = False
@@ -334,7 +334,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLAverKalmanAver.Location = New System.Drawing.Point(416, 118)
         Me.LbLAverKalmanAver.Name = "LbLAverKalmanAver"
         Me.LbLAverKalmanAver.Size = New System.Drawing.Size(60, 20)
-        Me.LbLAverKalmanAver.TabIndex = c_i7_Gain
+        Me.LbLAverKalmanAver.TabIndex = 25
         Me.LbLAverKalmanAver.Text = "0"
         Me.LbLAverKalmanAver.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.LbLAverKalmanAver.Visible = False
@@ -662,7 +662,7 @@ Partial Public Class FrmRALLELIA
         Me.btnStop.Name = "btnStop"
         Me.btnStop.Size = New System.Drawing.Size(74, 34)
         Me.btnStop.TabIndex = 10
-        Me.btnStop.Text = csStopOperate
+        Me.btnStop.Text = "Stop"
         '
         'txtCorrectionFactor3
         '
@@ -685,7 +685,7 @@ Partial Public Class FrmRALLELIA
         '
         'btnSaveToBoardCorrFactor
         '
-        Me.btnSaveToBoardCorrFactor.Location = New System.Drawing.Point(GrGraph_Top_Check, 20)
+        Me.btnSaveToBoardCorrFactor.Location = New System.Drawing.Point(166, 20)
         Me.btnSaveToBoardCorrFactor.Name = "btnSaveToBoardCorrFactor"
         Me.btnSaveToBoardCorrFactor.Size = New System.Drawing.Size(118, 34)
         Me.btnSaveToBoardCorrFactor.TabIndex = 7

@@ -215,7 +215,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLLastCapLLast.Location = New System.Drawing.Point(12, 120)
         Me.LbLLastCapLLast.Name = "LbLLastCapLLast"
         Me.LbLLastCapLLast.Size = New System.Drawing.Size(43, 15)
-        Me.LbLLastCapLLast.TabIndex = c_i7_Gain
+        Me.LbLLastCapLLast.TabIndex = 25
         Me.LbLLastCapLLast.Text = "Last:"
         '
         'LbLAverageLastLast
@@ -235,7 +235,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLPcentLastLast.BackColor = System.Drawing.SystemColors.ControlDark
         Me.LbLPcentLastLast.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLPcentLastLast.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.LbLPcentLastLast.Location = New System.Drawing.Point(ciApplStatusOperateStop, 120)
+        Me.LbLPcentLastLast.Location = New System.Drawing.Point(102, 120)
         Me.LbLPcentLastLast.Name = "LbLPcentLastLast"
         Me.LbLPcentLastLast.Size = New System.Drawing.Size(53, 15)
         Me.LbLPcentLastLast.TabIndex = 23
@@ -257,7 +257,7 @@ Partial Public Class FrmRALLELIA
         'LbLUnderCapLLast
         '
         Me.LbLUnderCapLLast.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.LbLUnderCapLLast.Location = New System.Drawing.Point(17, ciApplStatusOperateStart)
+        Me.LbLUnderCapLLast.Location = New System.Drawing.Point(17, 101)
         Me.LbLUnderCapLLast.Name = "LbLUnderCapLLast"
         Me.LbLUnderCapLLast.Size = New System.Drawing.Size(38, 15)
         Me.LbLUnderCapLLast.TabIndex = 21
@@ -269,7 +269,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLAverageUnderLast.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.LbLAverageUnderLast.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLAverageUnderLast.ForeColor = System.Drawing.SystemColors.HighlightText
-        Me.LbLAverageUnderLast.Location = New System.Drawing.Point(138, ciApplStatusOperateStart)
+        Me.LbLAverageUnderLast.Location = New System.Drawing.Point(138, 101)
         Me.LbLAverageUnderLast.Name = "LbLAverageUnderLast"
         Me.LbLAverageUnderLast.Size = New System.Drawing.Size(60, 15)
         Me.LbLAverageUnderLast.TabIndex = 20
@@ -281,7 +281,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLPcentUnderLast.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.LbLPcentUnderLast.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLPcentUnderLast.ForeColor = System.Drawing.SystemColors.HighlightText
-        Me.LbLPcentUnderLast.Location = New System.Drawing.Point(100, ciApplStatusOperateStart)
+        Me.LbLPcentUnderLast.Location = New System.Drawing.Point(100, 101)
         Me.LbLPcentUnderLast.Name = "LbLPcentUnderLast"
         Me.LbLPcentUnderLast.Size = New System.Drawing.Size(33, 15)
         Me.LbLPcentUnderLast.TabIndex = 19
@@ -294,7 +294,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLItemsUnderLast.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.LbLItemsUnderLast.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLItemsUnderLast.ForeColor = System.Drawing.SystemColors.HighlightText
-        Me.LbLItemsUnderLast.Location = New System.Drawing.Point(59, ciApplStatusOperateStart)
+        Me.LbLItemsUnderLast.Location = New System.Drawing.Point(59, 101)
         Me.LbLItemsUnderLast.Name = "LbLItemsUnderLast"
         Me.LbLItemsUnderLast.Size = New System.Drawing.Size(36, 15)
         Me.LbLItemsUnderLast.TabIndex = 18
@@ -514,13 +514,13 @@ Partial Public Class FrmRALLELIA
         Me.LstbxHistoryWgt.ItemHeight = 18
         Me.LstbxHistoryWgt.Location = New System.Drawing.Point(692, 18)
         Me.LstbxHistoryWgt.Name = "LstbxHistoryWgt"
-        Me.LstbxHistoryWgt.Size = New System.Drawing.Size(71, ciFilter_Max)
+        Me.LstbxHistoryWgt.Size = New System.Drawing.Size(71, 256)
         Me.LstbxHistoryWgt.TabIndex = 169
         Me.LstbxHistoryWgt.Visible = False
         '
         'LbLStartOperate
         '
-        Me.LbLStartOperate.Location = New System.Drawing.Point(571, GrGraph_Top_Catch)
+        Me.LbLStartOperate.Location = New System.Drawing.Point(571, 88)
         Me.LbLStartOperate.Name = "LbLStartOperate"
         Me.LbLStartOperate.Size = New System.Drawing.Size(172, 64)
         Me.LbLStartOperate.TabIndex = 172
@@ -618,7 +618,7 @@ Partial Public Class FrmRALLELIA
         '
         Me.txtLibFileName.Location = New System.Drawing.Point(200, -6)
         Me.txtLibFileName.Name = "txtLibFileName"
-        Me.txtLibFileName.Size = New System.Drawing.Size(GrGraph_Top_Check, 20)
+        Me.txtLibFileName.Size = New System.Drawing.Size(166, 20)
         Me.txtLibFileName.TabIndex = 15
         Me.txtLibFileName.Tag = "3"
         Me.txtLibFileName.Text = ""
@@ -634,7 +634,7 @@ Partial Public Class FrmRALLELIA
         Me.GrOperationMode.Location = New System.Drawing.Point(476, 344)
         Me.GrOperationMode.Name = "GrOperationMode"
         Me.GrOperationMode.Size = New System.Drawing.Size(339, 60)
-        Me.GrOperationMode.TabIndex = GrGraph_Height_Check
+        Me.GrOperationMode.TabIndex = 170
         Me.GrOperationMode.TabStop = False
         Me.GrOperationMode.Text = "Operation Mode"
         Me.GrOperationMode.Visible = False

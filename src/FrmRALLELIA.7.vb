@@ -25,11 +25,11 @@ Partial Public Class FrmRALLELIA
         'btnRunCalibProcess
         '
         btnRunCalibProcess.Enabled = False
-        btnRunCalibProcess.Location = New System.Drawing.Point(GrGraph_Height_Catch, 32)
+        btnRunCalibProcess.Location = New System.Drawing.Point(248, 32)
         btnRunCalibProcess.Name = "btnRunCalibProcess"
         btnRunCalibProcess.Size = New System.Drawing.Size(71, 34)
         btnRunCalibProcess.TabIndex = 1
-        btnRunCalibProcess.Text = csStartOperate
+        btnRunCalibProcess.Text = "Start"
         '
         'GrStaticWeight
         '
@@ -62,7 +62,7 @@ Partial Public Class FrmRALLELIA
         txtStaticWeight.ReadOnly = True
         txtStaticWeight.Size = New System.Drawing.Size(82, 29)
         txtStaticWeight.TabIndex = 10
-        txtStaticWeight.Text = cDCorrectionFactor
+        txtStaticWeight.Text = "1.000"
         txtStaticWeight.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'btnTare
@@ -133,7 +133,7 @@ Partial Public Class FrmRALLELIA
         GrCurrentSetpoint.Controls.Add(DLED_CurSetpoint)
         GrCurrentSetpoint.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         GrCurrentSetpoint.ForeColor = System.Drawing.Color.Black
-        GrCurrentSetpoint.Location = New System.Drawing.Point(cASetpoint_Index, 8)
+        GrCurrentSetpoint.Location = New System.Drawing.Point(504, 8)
         GrCurrentSetpoint.Name = "GrCurrentSetpoint"
         GrCurrentSetpoint.Size = New System.Drawing.Size(160, 82)
         GrCurrentSetpoint.TabIndex = 160
@@ -168,7 +168,7 @@ Partial Public Class FrmRALLELIA
         DLED_CurSetpoint.Font = New System.Drawing.Font("Times New Roman", 8.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(204, Byte), True)
         DLED_CurSetpoint.ForeColor = System.Drawing.Color.Black
         DLED_CurSetpoint.ImeMode = System.Windows.Forms.ImeMode.Disable
-        DLED_CurSetpoint.Location = New System.Drawing.Point(16, c_i7_Gain)
+        DLED_CurSetpoint.Location = New System.Drawing.Point(16, 25)
         DLED_CurSetpoint.Name = "DLED_CurSetpoint"
         DLED_CurSetpoint.Size = New System.Drawing.Size(127, 38)
         DLED_CurSetpoint.TabIndex = 135
@@ -208,7 +208,7 @@ Partial Public Class FrmRALLELIA
         LbLTotalCapLT_o.Location = New System.Drawing.Point(198, 93)
         LbLTotalCapLT_o.Name = "LbLTotalCapLT_o"
         LbLTotalCapLT_o.Size = New System.Drawing.Size(58, 22)
-        LbLTotalCapLT_o.TabIndex = GrGraph_Top_Check
+        LbLTotalCapLT_o.TabIndex = 166
         LbLTotalCapLT_o.Text = "Total:"
         LbLTotalCapLT_o.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
@@ -259,8 +259,8 @@ Partial Public Class FrmRALLELIA
         btnUnDoAllChanges.HighlightColor = System.Drawing.Color.LightSteelBlue
         btnUnDoAllChanges.Location = New System.Drawing.Point(420, 12)
         btnUnDoAllChanges.Name = "btnUnDoAllChanges"
-        btnUnDoAllChanges.Size = New System.Drawing.Size(114, ciApplStatusOperateStop)
-        btnUnDoAllChanges.TabIndex = GrGraph_Height_Check
+        btnUnDoAllChanges.Size = New System.Drawing.Size(114, 102)
+        btnUnDoAllChanges.TabIndex = 170
         btnUnDoAllChanges.Text = "Undo All Changes"
         '
         'btnShowDetails
@@ -275,7 +275,7 @@ Partial Public Class FrmRALLELIA
         btnShowDetails.Location = New System.Drawing.Point(364, 93)
         btnShowDetails.Name = "btnShowDetails"
         btnShowDetails.Shape = NineRays.Win.Widgets.ShapeKinds.None
-        btnShowDetails.Size = New System.Drawing.Size(GrGraph_Top_Catch, 21)
+        btnShowDetails.Size = New System.Drawing.Size(88, 21)
         btnShowDetails.TabIndex = 172
         btnShowDetails.Text = "Show Details"
         '

@@ -42,7 +42,7 @@ Partial Public Class FrmRALLELIA
         toolTip1 = New ToolTip()
         ToolTip1.AutoPopDelay = ciChW_sismaLimitTime
         ToolTip1.InitialDelay = 100
-        ToolTip1.ReshowDelay = ci_MaxItemsLastGraph
+        ToolTip1.ReshowDelay = 50
 
 
         Create_ErrorLogFileName()
@@ -297,9 +297,9 @@ exit_from_if_2:
         Dim ftStatus As Integer
         Dim ConDev As Integer
 
-        ' Fills a buffer of ciFilter_Max underscores for the device-info call to write into.
+        ' Fills a buffer of 256 underscores for the device-info call to write into.
         ' DevicesName is given the same size.
-        For k = 1 To ciFilter_Max
+        For k = 1 To 256
             SerialNumber1 = SerialNumber1 + "_"
         Next
 

@@ -10,7 +10,7 @@ Partial Public Class FrmRALLELIA
         Dim r As DialogResult = MessageBox.Show( _
                             "No response from card. Check connection and: Click 'No' to retry or 'Yes' to terminate application" & s, _
                             "Attention!!!", MessageBoxButtons.YesNo, _
-                            MessageBoxIcon.Information, CType(ciFilter_Max, MessageBoxDefaultButton))
+                            MessageBoxIcon.Information, MessageBoxDefaultButton.Button2)
         Refresh()
 
         ' Yes ends the application, and No retries the connection.
@@ -139,9 +139,9 @@ Partial Public Class FrmRALLELIA
         Do
 
             sResponse = ""
-            ' The expected reply length is c_i7_Gain plus the ID length. A False return means the
+            ' The expected reply length is 25 plus the ID length. A False return means the
             ' port could not be opened, and reading stops.
-            If Not Get_Response_From_ELRELIO(R_command, c_i7_Gain + j, sResponse) Then Exit Do
+            If Not Get_Response_From_ELRELIO(R_command, 25 + j, sResponse) Then Exit Do
             p1 = sResponse.Length
 
 
@@ -533,8 +533,8 @@ Partial Public Class FrmRALLELIA
             sValue = ""
             Open_AND_Read_ELRELIO_WIM(sValue)
         End If
-        ' Waits ciDecimatorMax before reading the parameters back.
-        Delay(ciDecimatorMax)
+        ' Waits 1000 ms before reading the parameters back.
+        Delay(1000)
         iTime_SavetoBoard(7) = GlobalConsts.GetTickCount
         Read_CHW_Parameters()
         Read_Material_name()
@@ -681,7 +681,7 @@ Partial Public Class FrmRALLELIA
         Dim r As DialogResult = MessageBox.Show( _
                             sAreUsureUwant2ExitFromLCW, _
                             "Attention!!!", MessageBoxButtons.YesNo, _
-                            MessageBoxIcon.Warning, CType(ciFilter_Max, MessageBoxDefaultButton))
+                            MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
         Refresh()
 
         If r = DialogResult.Yes Then
@@ -798,8 +798,8 @@ Partial Public Class FrmRALLELIA
             ShowLBLErrorMessage(GlobalConsts.ErrorLoControl)
             If lblErrMessage.Text = "Data not changed" Or lblErrMessage.Text.IndexOf("Setpoint") >= 0 Then
                 ' "Data not changed" and setpoint messages clear once the counter passes
-                ' ci_MaxItemsLastGraph.
-                If Timer_counter > ci_MaxItemsLastGraph Then
+                ' 50.
+                If Timer_counter > 50 Then
                     lblErrMessage.Text = ""
                     lblErrMessage.Visible = False
                     GrCurrentSetpoint.BackColor = GrCurWeight.BackColor

@@ -74,7 +74,7 @@ Partial Public Class FrmRALLELIA
         Me.txtSensitivity2.Text = cDSensitivity
         Me.LbLSensitivity.Location = New System.Drawing.Point(158, 168)
         Me.LbLSensitivity.Name = "LbLSensitivity"
-        Me.LbLSensitivity.Size = New System.Drawing.Size(GrGraph_Top_Catch, 15)
+        Me.LbLSensitivity.Size = New System.Drawing.Size(88, 15)
         Me.LbLSensitivity.TabIndex = 15
         Me.LbLSensitivity.Text = "Sensitivity :"
         Me.LbLSensitivity.Visible = False
@@ -105,12 +105,12 @@ Partial Public Class FrmRALLELIA
         Me.txtOnScaleTime.Name = "txtOnScaleTime"
         Me.txtOnScaleTime.Size = New System.Drawing.Size(43, 20)
         Me.txtOnScaleTime.TabIndex = 4
-        Me.txtOnScaleTime.Text = cD_CowThreshold_Out
+        Me.txtOnScaleTime.Text = "250"
         Me.txtPreSensorIgnoreTime.Location = New System.Drawing.Point(135, 42)
         Me.txtPreSensorIgnoreTime.Name = "txtPreSensorIgnoreTime"
         Me.txtPreSensorIgnoreTime.Size = New System.Drawing.Size(38, 20)
         Me.txtPreSensorIgnoreTime.TabIndex = 0
-        Me.txtPreSensorIgnoreTime.Text = cD_CowThreshold_Out
+        Me.txtPreSensorIgnoreTime.Text = "250"
         Me.LbLOnScaleTime.Location = New System.Drawing.Point(16, 22)
         Me.LbLOnScaleTime.Name = "LbLOnScaleTime"
         Me.LbLOnScaleTime.Size = New System.Drawing.Size(80, 16)
@@ -141,7 +141,7 @@ Partial Public Class FrmRALLELIA
         Me.GrOutputsTimingNormal.Controls.Add(Me.txtNormalWgtDelay)
         Me.GrOutputsTimingNormal.Controls.Add(Me.LbLNormalWgtDuration)
         Me.GrOutputsTimingNormal.Controls.Add(Me.LbLNormalWgtDelay)
-        Me.GrOutputsTimingNormal.Location = New System.Drawing.Point(GrGraph_Height_Check, 36)
+        Me.GrOutputsTimingNormal.Location = New System.Drawing.Point(170, 36)
         Me.GrOutputsTimingNormal.Name = "GrOutputsTimingNormal"
         Me.GrOutputsTimingNormal.Size = New System.Drawing.Size(126, 72)
         Me.GrOutputsTimingNormal.TabIndex = 13
@@ -151,12 +151,12 @@ Partial Public Class FrmRALLELIA
         Me.txtNormalWgtDuration.Name = "txtNormalWgtDuration"
         Me.txtNormalWgtDuration.Size = New System.Drawing.Size(37, 20)
         Me.txtNormalWgtDuration.TabIndex = 4
-        Me.txtNormalWgtDuration.Text = cD_CowThreshold_Out
+        Me.txtNormalWgtDuration.Text = "250"
         Me.txtNormalWgtDelay.Location = New System.Drawing.Point(64, 16)
         Me.txtNormalWgtDelay.Name = "txtNormalWgtDelay"
         Me.txtNormalWgtDelay.Size = New System.Drawing.Size(38, 20)
         Me.txtNormalWgtDelay.TabIndex = 0
-        Me.txtNormalWgtDelay.Text = cD_CowThreshold_Out
+        Me.txtNormalWgtDelay.Text = "250"
         Me.LbLNormalWgtDuration.Location = New System.Drawing.Point(8, 48)
         Me.LbLNormalWgtDuration.Name = "LbLNormalWgtDuration"
         Me.LbLNormalWgtDuration.Size = New System.Drawing.Size(48, 18)
@@ -182,12 +182,12 @@ Partial Public Class FrmRALLELIA
         Me.txtOverWgtDuration.Name = "txtOverWgtDuration"
         Me.txtOverWgtDuration.Size = New System.Drawing.Size(37, 20)
         Me.txtOverWgtDuration.TabIndex = 4
-        Me.txtOverWgtDuration.Text = cD_CowThreshold_Out
+        Me.txtOverWgtDuration.Text = "250"
         Me.txtOverWgtDelay.Location = New System.Drawing.Point(68, 16)
         Me.txtOverWgtDelay.Name = "txtOverWgtDelay"
         Me.txtOverWgtDelay.Size = New System.Drawing.Size(38, 20)
         Me.txtOverWgtDelay.TabIndex = 0
-        Me.txtOverWgtDelay.Text = cD_CowThreshold_Out
+        Me.txtOverWgtDelay.Text = "250"
         Me.LbLOverWgtDuration.Location = New System.Drawing.Point(16, 48)
         Me.LbLOverWgtDuration.Name = "LbLOverWgtDuration"
         Me.LbLOverWgtDuration.Size = New System.Drawing.Size(48, 18)
@@ -227,12 +227,12 @@ Partial Public Class FrmRALLELIA
         Me.txtUnderWgtDuration.Name = "txtUnderWgtDuration"
         Me.txtUnderWgtDuration.Size = New System.Drawing.Size(37, 20)
         Me.txtUnderWgtDuration.TabIndex = 4
-        Me.txtUnderWgtDuration.Text = cD_CowThreshold_Out
+        Me.txtUnderWgtDuration.Text = "250"
         Me.txtUnderWgtDelay.Location = New System.Drawing.Point(76, 16)
         Me.txtUnderWgtDelay.Name = "txtUnderWgtDelay"
         Me.txtUnderWgtDelay.Size = New System.Drawing.Size(38, 20)
         Me.txtUnderWgtDelay.TabIndex = 0
-        Me.txtUnderWgtDelay.Text = cD_CowThreshold_Out
+        Me.txtUnderWgtDelay.Text = "250"
         Me.LbLUnderWgtDuration.Location = New System.Drawing.Point(8, 48)
         Me.LbLUnderWgtDuration.Name = "LbLUnderWgtDuration"
         Me.LbLUnderWgtDuration.Size = New System.Drawing.Size(64, 18)
@@ -300,14 +300,14 @@ Partial Public Class FrmRALLELIA
         Me.RB_SP3_is_Active.BackColor = System.Drawing.SystemColors.Control
         Me.RB_SP3_is_Active.Location = New System.Drawing.Point(239, 16)
         Me.RB_SP3_is_Active.Name = "RB_SP3_is_Active"
-        Me.RB_SP3_is_Active.Size = New System.Drawing.Size(105, c_i7_Gain)
+        Me.RB_SP3_is_Active.Size = New System.Drawing.Size(105, 25)
         Me.RB_SP3_is_Active.TabIndex = 10
         Me.RB_SP3_is_Active.Tag = "3"
         Me.RB_SP3_is_Active.Text = "SP3"
         Me.RB_SP2_is_Active.BackColor = System.Drawing.SystemColors.Control
         Me.RB_SP2_is_Active.Location = New System.Drawing.Point(119, 16)
         Me.RB_SP2_is_Active.Name = "RB_SP2_is_Active"
-        Me.RB_SP2_is_Active.Size = New System.Drawing.Size(100, c_i7_Gain)
+        Me.RB_SP2_is_Active.Size = New System.Drawing.Size(100, 25)
         Me.RB_SP2_is_Active.TabIndex = 9
         Me.RB_SP2_is_Active.Tag = "2"
         Me.RB_SP2_is_Active.Text = "SP2"
@@ -315,7 +315,7 @@ Partial Public Class FrmRALLELIA
         Me.RB_SP1_is_Active.Checked = True
         Me.RB_SP1_is_Active.Location = New System.Drawing.Point(8, 16)
         Me.RB_SP1_is_Active.Name = "RB_SP1_is_Active"
-        Me.RB_SP1_is_Active.Size = New System.Drawing.Size(96, c_i7_Gain)
+        Me.RB_SP1_is_Active.Size = New System.Drawing.Size(96, 25)
         Me.RB_SP1_is_Active.TabIndex = 8
         Me.RB_SP1_is_Active.TabStop = True
         Me.RB_SP1_is_Active.Tag = "1"
@@ -334,7 +334,7 @@ Partial Public Class FrmRALLELIA
         Me.GrValidLimitMax.Controls.Add(Me.LbLMaxWgtLimitUnit)
         Me.GrValidLimitMax.Controls.Add(Me.Label25)
         Me.GrValidLimitMax.Controls.Add(Me.txtMaxWgtLimit_P)
-        Me.GrValidLimitMax.Location = New System.Drawing.Point(ciFilter_Max, 14)
+        Me.GrValidLimitMax.Location = New System.Drawing.Point(256, 14)
         Me.GrValidLimitMax.Name = "GrValidLimitMax"
         Me.GrValidLimitMax.Size = New System.Drawing.Size(188, 47)
         Me.GrValidLimitMax.TabIndex = 2
@@ -354,7 +354,7 @@ Partial Public Class FrmRALLELIA
         Me.LbLMaxWgtLimitUnit.TabIndex = 6
         Me.LbLMaxWgtLimitUnit.Text = "ton"
         Me.LbLMaxWgtLimitUnit.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        Me.Label25.Location = New System.Drawing.Point(ci_MaxItemsLastGraph, 21)
+        Me.Label25.Location = New System.Drawing.Point(50, 21)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(24, 18)
         Me.Label25.TabIndex = 3
@@ -539,15 +539,15 @@ Partial Public Class FrmRALLELIA
         Me.LbLGeneralInfo.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.LbLGeneralInfo.Location = New System.Drawing.Point(406, 12)
         Me.LbLGeneralInfo.Name = "LbLGeneralInfo"
-        Me.LbLGeneralInfo.Size = New System.Drawing.Size(GrGraph_Height_Catch, 114)
-        Me.LbLGeneralInfo.TabIndex = GrGraph_Top_Check
+        Me.LbLGeneralInfo.Size = New System.Drawing.Size(248, 114)
+        Me.LbLGeneralInfo.TabIndex = 166
         Me.LbLGeneralInfo.Text = "GeneralInfo"
         Me.LbLGeneralInfo.Visible = False
         Me.btnSuspendResume.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.btnSuspendResume.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(177, Byte))
         Me.btnSuspendResume.Location = New System.Drawing.Point(412, 286)
         Me.btnSuspendResume.Name = "btnSuspendResume"
-        Me.btnSuspendResume.Size = New System.Drawing.Size(60, c_i7_Gain)
+        Me.btnSuspendResume.Size = New System.Drawing.Size(60, 25)
         Me.btnSuspendResume.TabIndex = 165
         Me.btnSuspendResume.Text = "Suspend"
         Me.btnSuspendResume.Visible = False
