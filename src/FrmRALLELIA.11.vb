@@ -534,7 +534,7 @@ Partial Public Class FrmRALLELIA
 
       ' Only the zero limits can block saving here, and equality is rejected because L_E is 0. Any
       ' exception is logged and the function still returns True.
-      If ValidationTest2(txtZeroMax, txtZeroMin, LbLZeroMax, LbLZeroMin, 0) = False Then
+      If ValidationTest2(txtZeroMax, txtZeroMin, LbLZeroMax, LbLZeroMin, cLess) = False Then
         Return False : Exit Function
       End If
 
@@ -602,7 +602,7 @@ Partial Public Class FrmRALLELIA
       End If
 
       If f1 = f2 Then
-        If L_E = 1 Then
+        If L_E = cLess_and_EQ Then
           Call Do_txt_enabled(True)
           Return True : Exit Function
 

@@ -491,7 +491,7 @@ Partial Public Class FrmRALLELIA
 
 
     Private Sub Read_RS_485_address()
-        Read_ELRELIO_WIM_TXTBOX(cA_RS485_address, txtRS485address, i_RS485_address, "0", "0")
+        Read_ELRELIO_WIM_TXTBOX(cA_RS485_address, txtRS485address, i_RS485_address, cD_RS485_address, "0")
     End Sub
 
     Private Sub SaveNew_RS_485_address()

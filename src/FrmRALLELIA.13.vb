@@ -307,7 +307,7 @@ Partial Public Class FrmRALLELIA
 
         ' Address switching is ignored while the form is suspended, that is, while the button
         ' offers "Resume".
-        If btnSuspendResume.Text = "Resume" Then
+        If btnSuspendResume.Text = csResume Then
 
         Else
 
@@ -598,7 +598,7 @@ Partial Public Class FrmRALLELIA
         Dim sReadCommand As String
 
         LBLWork.BackColor = Me.BackColor
-        Read_ELRELIO_WIM(cR_WIM_AUTOZERO_WGT_ACT_N, LBLWork, "0", sTemp, "1")
+        Read_ELRELIO_WIM(cR_WIM_AUTOZERO_WGT_ACT_N, LBLWork, "0", sTemp, cD_WIM_AUTOZERO_WGT_ACT_N)
         i_AutoZeroAct = CInt(LBLWork.Text)
 
 
@@ -615,7 +615,7 @@ Partial Public Class FrmRALLELIA
             chkAutoZeroAct.ForeColor = LBLWork.ForeColor
 
             If LBLWork.Text <> "0" Then
-                Write_ELRELIO_WIM("W1047" + Chr(13) + "0" + Chr(13), LBLWork, "0", sError)
+                Write_ELRELIO_WIM(cW_WIM_AUTOZERO_WGT_ACT_N + "0" + Chr(13), LBLWork, "0", sError)
                 System.Threading.Thread.Sleep(iProgressBAR_Save_Delay)
             End If
         End If
@@ -630,9 +630,9 @@ Partial Public Class FrmRALLELIA
             chkAutoZeroAct.ForeColor = Me.ForeColor
         End If
 
-        Read_ELRELIO_WIM_TXTBOX(cA_WIM_AUTOZERO_WGT_UP_N, txtZeroMax, Me.f_AutoZeroMax, "15", gsCurResolutionFormat)
+        Read_ELRELIO_WIM_TXTBOX(cA_WIM_AUTOZERO_WGT_UP_N, txtZeroMax, Me.f_AutoZeroMax, cD_WIM_AUTOZERO_WGT_UP_N, gsCurResolutionFormat)
         Read_ELRELIO_WIM_TXTBOX(cA_WIM_AUTOZERO_WGT_LO_N, txtZeroMin, Me.f_AutoZeroMin, cD_WIM_AUTOZERO_WGT_LO_N, gsCurResolutionFormat)
-        Read_ELRELIO_WIM_TXTBOX(cA_WIM_AUTOZERO_TIME_SEC_N, txtAutoZero_TimeLimit, Me.i_AutoZero_TimeLimit, "4", "0")
+        Read_ELRELIO_WIM_TXTBOX(cA_WIM_AUTOZERO_TIME_SEC_N, txtAutoZero_TimeLimit, Me.i_AutoZero_TimeLimit, cD_WIM_AUTOZERO_TIME_N, "0")
 
     End Sub
 

@@ -2,7 +2,7 @@ Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
 
     Private Sub Read_CHW_MaxLoad()
-        Read_ELRELIO_WIM_TXTBOX(4, txtWork, fMaximumLoad, cD4_MaximumLoad, gsCurResolutionFormat)
+        Read_ELRELIO_WIM_TXTBOX(cA4_MaximumLoad, txtWork, fMaximumLoad, cD4_MaximumLoad, gsCurResolutionFormat)
     End Sub
 
     Private Sub Read_CHW_Parameters()
@@ -42,7 +42,7 @@ Partial Public Class FrmRALLELIA
             GrTare.Visible = False
         End If
 
-        Read_ELRELIO_WIM_TXTBOX(cASetpoint_Index, txtSetPoint_index, iSetpoint_Index, "1", "0")
+        Read_ELRELIO_WIM_TXTBOX(cASetpoint_Index, txtSetPoint_index, iSetpoint_Index, cDSetpoint_Index, "0")
         ' Only setpoints 1 to 3 exist, so any other index from the board falls back to 1.
         If iSetpoint_Index < 1 Or iSetpoint_Index > 3 Then
             iSetpoint_Index = "1"
@@ -52,11 +52,11 @@ Partial Public Class FrmRALLELIA
         Read_ELRELIO_WIM_TXTBOX(cAVolumeItems, txtVolumeItems, iVolumeItems, cDVolumeItems, "0")
         iMaxItemsLast = iVolumeItems
 
-        Read_ELRELIO_WIM_TXTBOX(cAFailLimit, TxtFailLimit, fFailLimit, "15", "0.0")
+        Read_ELRELIO_WIM_TXTBOX(cAFailLimit, TxtFailLimit, fFailLimit, cDFailLimit, "0.0")
 
         ' "0" selects normally closed and "1" normally open; any other value leaves both radio
         ' buttons as they are.
-        Read_ELRELIO_WIM_TXTBOX(cASensorPolarityIndex, TxtSensorPolarityIndex, iSensorPolarityIndex, "1", "0")
+        Read_ELRELIO_WIM_TXTBOX(cASensorPolarityIndex, TxtSensorPolarityIndex, iSensorPolarityIndex, cDSensorPolarityIndex, "0")
         Dim sPolarity As String = TxtSensorPolarityIndex.Text
         Select Case sPolarity
             Case "0"
@@ -67,10 +67,10 @@ Partial Public Class FrmRALLELIA
                 Select_SensorPolarity(RBNormalyOpen)
         End Select
 
-        Read_ELRELIO_WIM_TXTBOX(cAMinWgtLimit_P, txtMinWgtLimit_P, fMinWgtLimit_P, "80", "0.0")
+        Read_ELRELIO_WIM_TXTBOX(cAMinWgtLimit_P, txtMinWgtLimit_P, fMinWgtLimit_P, cDMinWgtLimit_P, "0.0")
         Read_ELRELIO_WIM_TXTBOX(cAMaxWgtLimit_P, txtMaxWgtLimit_P, fMaxWgtLimit_P, cDMaxWgtLimit_P, "0.0")
 
-        Read_ELRELIO_WIM_TXTBOX(cAOneOR_TwoRejects, txtOneOrTowRejects, iOneOR_TwoRejects, "2", "0")
+        Read_ELRELIO_WIM_TXTBOX(cAOneOR_TwoRejects, txtOneOrTowRejects, iOneOR_TwoRejects, cDOneOR_TwoRejects, "0")
         ' Only "1" means one reject output; any other value shows the two-reject layout.
         If txtOneOrTowRejects.Text = "1" Then
             RBOneReject.Checked = True
@@ -81,9 +81,9 @@ Partial Public Class FrmRALLELIA
         RBTwoReject.Checked = Not RBOneReject.Checked
         SetBackcolorForRBReject()
 
-        Read_ELRELIO_WIM_CHK(cA_modeStartsByReSet, ChkmodeStartsByReSet, iModeStartsByReSet_BRD, iModeStartsByReSet_PC, "1", Me)
-        Read_ELRELIO_WIM_TXTBOX(cAOnScaleTime, txtOnScaleTime, fOnScaleTime, "80", "0")
-        Read_ELRELIO_WIM_TXTBOX(cAPreSensorIgnoreTime, txtPreSensorIgnoreTime, fPreSensorIgnoreTime, "0", "0")
+        Read_ELRELIO_WIM_CHK(cA_modeStartsByReSet, ChkmodeStartsByReSet, iModeStartsByReSet_BRD, iModeStartsByReSet_PC, cD_modeStartsByReSet, Me)
+        Read_ELRELIO_WIM_TXTBOX(cAOnScaleTime, txtOnScaleTime, fOnScaleTime, cDOnScaleTime, "0")
+        Read_ELRELIO_WIM_TXTBOX(cAPreSensorIgnoreTime, txtPreSensorIgnoreTime, fPreSensorIgnoreTime, cDPreSensorIgnoreTime, "0")
         Read_ELRELIO_WIM_TXTBOX(cASensorTimeout, txtSensorTimeout, fSensorTimeout, cDSensorTimeout, "0")
 
         Read_ELRELIO_WIM_TXTBOX(cACorrectionFactor, txtCorrectionFactor, fCorrectionFactor, cDCorrectionFactor, "0.0000")
@@ -98,7 +98,7 @@ Partial Public Class FrmRALLELIA
 
         ' This setting is always reset to 0 and written back on every read, whatever the board
         ' holds.
-        Read_ELRELIO_WIM_TXTBOX(cAShow_Reliability_Estimate, txtShow_Reliability_Estimate, iShow_Reliability_Estimate, "0", "0")
+        Read_ELRELIO_WIM_TXTBOX(cAShow_Reliability_Estimate, txtShow_Reliability_Estimate, iShow_Reliability_Estimate, cDShow_Reliability_Estimate, "0")
         txtShow_Reliability_Estimate.Text = "0"
         If_fParam_is_New_Then_Save_to_Board(Me.txtShow_Reliability_Estimate, iShow_Reliability_Estimate, cWShow_Reliability_Estimate, Me.ProgressBar1)
 

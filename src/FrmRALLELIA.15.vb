@@ -45,12 +45,12 @@ Partial Public Class FrmRALLELIA
         Do_TimeFormat_ms_Test(sender, "0")
     End Sub
     Private Sub Do_SuspendResume()
-        If btnSuspendResume.Text = "Suspend" Then
-            btnSuspendResume.Text = "Resume" : toolTip1.SetToolTip(btnSuspendResume, csClick_Cont_to_reconnect_this_appl)
+        If btnSuspendResume.Text = csSuspend Then
+            btnSuspendResume.Text = csResume : toolTip1.SetToolTip(btnSuspendResume, csClick_Cont_to_reconnect_this_appl)
             ' Suspending clears PrevLbLNext_Text, and Resume copies it back into LBLWork2.
             PrevLbLNext_Text = "" : Port_Stop_Flag = True : Port_Cont_Flag = False
         Else
-            btnSuspendResume.Text = "Suspend" : Port_Stop_Flag = False : Port_Cont_Flag = True
+            btnSuspendResume.Text = csSuspend : Port_Stop_Flag = False : Port_Cont_Flag = True
             LBLWork2.Text = PrevLbLNext_Text : toolTip1.SetToolTip(btnSuspendResume, csClick_Stop_to_run_other_appl)
         End If
         ' Text boxes and the context menu are enabled only while the link is connected. The
@@ -81,7 +81,7 @@ Partial Public Class FrmRALLELIA
                 End If
             End If
         End If
-        If btnSuspendResume.Text = "Resume" Then
+        If btnSuspendResume.Text = csResume Then
             ' Port_Stop_Flag is cleared after closing, so the port is closed only once per
             ' suspend.
             If Port_Stop_Flag Then m_CommPort.Close() : Port_Stop_Flag = False
@@ -97,7 +97,7 @@ Partial Public Class FrmRALLELIA
                 Catch ee As System.Exception
                     ' If the open fails, the button goes back to "Resume" and Port_Cont_Flag stays
                     ' True. The next Resume click then retries the open.
-                    btnSuspendResume.Text = "Resume" : Port_Cont_Flag = True : Port_Stop_Flag = False
+                    btnSuspendResume.Text = csResume : Port_Cont_Flag = True : Port_Stop_Flag = False
                     LBLWork2.Text = csBoard_isBuzy_by_another_Application : Board_isBuzy_by_another_Application = True
                     LBLWork2.Visible = True : LBLWork2.Left = GrCommunication.Left
                     LBLWork2.Top = GrCommunication.Top + GrCommunication.Height : LBLWork2.Width = 2 * GrCommunication.Width : LBLWork2.Top = btnSuspendResume.Top + 1.2 * btnSuspendResume.Height
@@ -300,17 +300,17 @@ Statistics_next:
     End Sub
     Public Sub Do_P_Flag2()
         Dim sRes As String = "" : Dim sModuleFunction As String = "Do_P_Flag2"
-        If P_Flag2 = 1 Then 'No Data from the grapf
+        If P_Flag2 = P_Flag_P_Key Then 'No Data from the grapf
             ' With an empty history, the "No data" message stays on screen for about 1.1 s and the
             ' request is dropped by resetting P_Flag2 to 0.
             If LstbxHistory.Items.Count <= 0 Then
                 lblErrMessage.Text = "No data" : lblErrMessage.Visible = True : lblErrMessage.Refresh()
-                Timer_counter = 0 : Delay(1111) : P_Flag2 = 0 : Exit Sub
+                Timer_counter = 0 : Delay(1111) : P_Flag2 = P_Flag_No : Exit Sub
             End If
             Try 'Get Last Dinamic Weighty
                 ' P_Flag2 moves from 1 to 2 only after "P" was written. A failed write leaves it
                 ' at 1, so the request is retried.
-                m_CommPort.WriteCOM("P") : Delay(100) : P_Flag2 = 2
+                m_CommPort.WriteCOM("P") : Delay(100) : P_Flag2 = P_Flag_P_W
             Catch ee As System.Exception
                 sRes = ee.Message : GlobalConsts.Add_to_ErrorLogFileName(sModule & " " & sModuleFunction & " " & sRes)
             End Try

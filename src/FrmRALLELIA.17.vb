@@ -225,7 +225,7 @@ Partial Public Class FrmRALLELIA
     Public Sub Init_ExtFTR_WGT()
         Dim i As Int32
         ' Slots 0 to 200 are cleared, though the ring uses only 0 to 199.
-        For i = 0 To 200
+        For i = 0 To ciExternFilterWgtSize
             fExtFTR_WGT(i) = 0s
         Next
         iExtFTR_WGT_yungest_index = 0 'index for THE YUNGEST Weight
@@ -248,12 +248,12 @@ Partial Public Class FrmRALLELIA
         fExtFTR_WGT_SUM = fExtFTR_WGT_PrevSUM + fCurWgt - fExtFTR_WGT(iExtFTR_WGT_oldest_index)
 
         iExtFTR_WGT_yungest_index += 1 'index for THE YUNGEST Weight
-        If iExtFTR_WGT_yungest_index >= 200 Then
+        If iExtFTR_WGT_yungest_index >= ciExternFilterWgtSize Then
             bExtFTR_WGT_BufferFULL_Flag = True
             iExtFTR_WGT_yungest_index = 0
         End If
         iExtFTR_WGT_oldest_index += 1            'index for THE OLDEST Weight
-        If iExtFTR_WGT_oldest_index >= 200 Then iExtFTR_WGT_oldest_index = 0
+        If iExtFTR_WGT_oldest_index >= ciExternFilterWgtSize Then iExtFTR_WGT_oldest_index = 0
 
         If bExtFTR_WGT_BufferFULL_Flag = False Then
             ' Before the first wrap the youngest index equals the number of readings taken.

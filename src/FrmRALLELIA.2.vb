@@ -249,7 +249,7 @@ Partial Public Class FrmRALLELIA
     ''' <summary>
     ''' 5001 bytes, indexes 0 to 5000.
     ''' </summary>
-    Dim bReadAfterSave_Flag(5000) As Byte
+    Dim bReadAfterSave_Flag(ciReadAfterSave_Max) As Byte
 
     '************************************************
     'iProgressBAR_Save_Delay and iTime_SavetoBoard 
@@ -423,7 +423,7 @@ Partial Public Class FrmRALLELIA
     ''' <summary>
     ''' 201 slots, indexes 0 to 200. Glob_sR has the same size.
     ''' </summary>
-    Dim fExtFTR_WGT(200) As Single
+    Dim fExtFTR_WGT(ciExternFilterWgtSize) As Single
     Dim bExtFTR_WGT_BufferFULL_Flag As Boolean = False
     Dim Glob_sR(200) As String
 
@@ -471,12 +471,12 @@ Partial Public Class FrmRALLELIA
     '*********************************************************************************************************
     'Tab_Nominal: Filters
     '*********************************************************************************************************
-    Dim iFilter1Min As Integer = 2
+    Dim iFilter1Min As Integer = ciFilter_Min
     ''' <summary>
     ''' Filter and decimator settings below 2 are out of range. The upper limits come from
     ''' ciFilter_Max and ciDecimatorMax.
     ''' </summary>
-    Dim iFilter2Min As Integer = 2
+    Dim iFilter2Min As Integer = ciFilter_Min
     Dim iDecimatorMin As Integer = 2
 
 

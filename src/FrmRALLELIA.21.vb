@@ -52,41 +52,41 @@ Partial Public Class FrmRALLELIA
     Public Sub Init_txt_names_VKB()
         ' Each slot number is the key for a caption shown on the virtual keyboard. Captions are
         ' copied from the current control texts, so rerun this after any caption changes.
-        sdrSenderName(1) = GrSetpoints.Text & " / " & Me.RB_SP1_is_Active.Text
-        sdrSenderName(2) = GrSetpoints.Text & " / " & Me.RB_SP2_is_Active.Text
-        sdrSenderName(3) = GrSetpoints.Text & " / " & Me.RB_SP3_is_Active.Text
+        sdrSenderName(sdrSender.SP1) = GrSetpoints.Text & " / " & Me.RB_SP1_is_Active.Text
+        sdrSenderName(sdrSender.SP2) = GrSetpoints.Text & " / " & Me.RB_SP2_is_Active.Text
+        sdrSenderName(sdrSender.SP3) = GrSetpoints.Text & " / " & Me.RB_SP3_is_Active.Text
 
-        sdrSenderName(32) = GrTare.Text
-        sdrSenderName(33) = Me.GrProoduct_Name.Text
-        sdrSenderName(4) = GrValidSetpointLimits.Text & " / " & Me.GrValidLimitMin.Text
-        sdrSenderName(5) = GrValidSetpointLimits.Text & " / " & Me.GrValidLimitMax.Text
+        sdrSenderName(sdrSender.Tare) = GrTare.Text
+        sdrSenderName(sdrSender.Material_Name) = Me.GrProoduct_Name.Text
+        sdrSenderName(sdrSender.MinWgtLimit_P) = GrValidSetpointLimits.Text & " / " & Me.GrValidLimitMin.Text
+        sdrSenderName(sdrSender.MaxWgtLimit_P) = GrValidSetpointLimits.Text & " / " & Me.GrValidLimitMax.Text
 
-        sdrSenderName(6) = GrOutputsTiming.Text & " / " & GrOutputsTimingOver.Text & " / " & Me.LbLOverWgtDelay.Text
-        sdrSenderName(7) = GrOutputsTiming.Text & " / " & GrOutputsTimingOver.Text & " / " & Me.LbLOverWgtDuration.Text
-        sdrSenderName(8) = GrOutputsTiming.Text & " / " & GrOutputsTimingNormal.Text & " / " & Me.LbLNormalWgtDelay.Text
-        sdrSenderName(9) = GrOutputsTiming.Text & " / " & GrOutputsTimingNormal.Text & " / " & Me.LbLNormalWgtDuration.Text
-        sdrSenderName(10) = GrOutputsTiming.Text & " / " & GrOutputsTimingUnder.Text & " / " & Me.LbLUnderWgtDelay.Text
-        sdrSenderName(11) = GrOutputsTiming.Text & " / " & GrOutputsTimingUnder.Text & " / " & Me.LbLUnderWgtDuration.Text
+        sdrSenderName(sdrSender.OverWgtDelay) = GrOutputsTiming.Text & " / " & GrOutputsTimingOver.Text & " / " & Me.LbLOverWgtDelay.Text
+        sdrSenderName(sdrSender.OverWgtDuration) = GrOutputsTiming.Text & " / " & GrOutputsTimingOver.Text & " / " & Me.LbLOverWgtDuration.Text
+        sdrSenderName(sdrSender.NormalWgtDelay) = GrOutputsTiming.Text & " / " & GrOutputsTimingNormal.Text & " / " & Me.LbLNormalWgtDelay.Text
+        sdrSenderName(sdrSender.NormalWgtDuration) = GrOutputsTiming.Text & " / " & GrOutputsTimingNormal.Text & " / " & Me.LbLNormalWgtDuration.Text
+        sdrSenderName(sdrSender.UnderWgtDelay) = GrOutputsTiming.Text & " / " & GrOutputsTimingUnder.Text & " / " & Me.LbLUnderWgtDelay.Text
+        sdrSenderName(sdrSender.UnderWgtDuration) = GrOutputsTiming.Text & " / " & GrOutputsTimingUnder.Text & " / " & Me.LbLUnderWgtDuration.Text
 
 
-        sdrSenderName(18) = GrScaleTiming.Text & " / " & Me.LbLOnScaleTime.Text
-        sdrSenderName(19) = GrScaleTiming.Text & " / " & Me.LbLPreSensorIgnoreTime.Text
-        sdrSenderName(20) = GrScaleTiming.Text & " / " & Me.LbLSensorTimeout.Text
+        sdrSenderName(sdrSender.OnScaleTime) = GrScaleTiming.Text & " / " & Me.LbLOnScaleTime.Text
+        sdrSenderName(sdrSender.PreSensorIgnoreTime) = GrScaleTiming.Text & " / " & Me.LbLPreSensorIgnoreTime.Text
+        sdrSenderName(sdrSender.SensorTimeout) = GrScaleTiming.Text & " / " & Me.LbLSensorTimeout.Text
 
-        sdrSenderName(12) = GrLastSummaryLimits.Text & " / " & Me.LbLVolumeItems.Text
-        sdrSenderName(13) = GrLastSummaryLimits.Text & " / " & Me.LbLFail_Value.Text
+        sdrSenderName(sdrSender.VolumeItems) = GrLastSummaryLimits.Text & " / " & Me.LbLVolumeItems.Text
+        sdrSenderName(sdrSender.FailLimit) = GrLastSummaryLimits.Text & " / " & Me.LbLFail_Value.Text
 
-        sdrSenderName(27) = GrFiltering.Text & " / " & Me.LbLFilter1.Text
-        sdrSenderName(28) = GrFiltering.Text & " / " & Me.LbLFilter2.Text
-        sdrSenderName(29) = GrFiltering.Text & " / " & Me.LbLDecimator.Text
+        sdrSenderName(sdrSender.Filter1) = GrFiltering.Text & " / " & Me.LbLFilter1.Text
+        sdrSenderName(sdrSender.Filter2) = GrFiltering.Text & " / " & Me.LbLFilter2.Text
+        sdrSenderName(sdrSender.Decimator) = GrFiltering.Text & " / " & Me.LbLDecimator.Text
 
-        sdrSenderName(24) = GrAutoZero.Text & " / " & Me.LbLZeroMax.Text
-        sdrSenderName(23) = GrAutoZero.Text & " / " & Me.LbLZeroMin.Text
-        sdrSenderName(25) = GrAutoZero.Text & " / " & Me.LbLAutoTare_TimeLimit.Text
-        sdrSenderName(26) = GrCommunication.Text & " / " & Me.LbLRS485_address.Text
+        sdrSenderName(sdrSender.ZeroMax) = GrAutoZero.Text & " / " & Me.LbLZeroMax.Text
+        sdrSenderName(sdrSender.ZeroMin) = GrAutoZero.Text & " / " & Me.LbLZeroMin.Text
+        sdrSenderName(sdrSender.AutoZero_TimeLimit) = GrAutoZero.Text & " / " & Me.LbLAutoTare_TimeLimit.Text
+        sdrSenderName(sdrSender.RS485address) = GrCommunication.Text & " / " & Me.LbLRS485_address.Text
 
-        sdrSenderName(30) = GrCorrectionFactor.Text & " / " & Me.LbLStaticWeightCalib.Text
-        sdrSenderName(31) = "Log Fle Name:"
+        sdrSenderName(sdrSender.StaticWeightCalib) = GrCorrectionFactor.Text & " / " & Me.LbLStaticWeightCalib.Text
+        sdrSenderName(sdrSender.Log_File_Name) = "Log Fle Name:"
     End Sub
     Public Sub Click_Text_Box_String(ByVal Sender As Object, ByVal fraConteiner As System.Windows.Forms.Control)
         ' With the keyboard option off, clicks on text boxes do nothing here.
@@ -103,7 +103,7 @@ Partial Public Class FrmRALLELIA
         gsdrSender = sdrSender.Log_File_Name
         Show_VirtualKeyBoard(Sender, fraConteiner, Master_M_Form)
         frmKeyBoard.LbLValueName.Text = "Log File Name"
-        frmKeyBoard.cmdNumber(14).Enabled = True
+        frmKeyBoard.cmdNumber(frmKeyBoardC.ciKeyEnter).Enabled = True
         ' This puts the caret at the keyboard's pointer without selecting any text, so typing does
         ' not replace the whole value.
         frmKeyBoard.txtDigNumber.SelectionStart = frmKeyBoard.iPointer

@@ -466,7 +466,7 @@ Partial Public Class FrmRALLELIA
         message = message & vbLf & vbCr & "and click 'Show Details' again."
 
         If HisGraph_Is_Installed = True Then
-            P_Flag2 = 1
+            P_Flag2 = P_Flag_P_Key
             ' Starting again at 0 makes the next Do_Buffers_Array fill Glob_sR from index 1.
             iG = 0
         Else

@@ -144,8 +144,8 @@ Partial Public Class FrmRALLELIA
             ' Case of calls by real COM port
 
             GlobalConsts.m_CommPort.WriteCOM("?")
-            ' "?" requests the filtered weight. &HE is 14, the same as icMaximumInputLength.
-            ibuf = GlobalConsts.m_CommPort.ReadCOM(&HE)
+            ' "?" requests the filtered weight.
+            ibuf = GlobalConsts.m_CommPort.ReadCOM(icMaximumInputLength)
 
             buf_str = GlobalConsts.m_CommPort.InputStreamString
 

@@ -318,13 +318,13 @@ Partial Public Class FrmRALLELIA
                 ' Returns 2 if a value was altered by reformatting or any line failed, and 1 only
                 ' after every line was read and matched.
                 If Flag_Illegal_Chage_Lib_file Then
-                    Read_CHW_Param_From_Library = 2
+                    Read_CHW_Param_From_Library = ciLibFileExists_But_it_is_Not_Valid
                 Else
                     If sLine = csInvLibFile Then
                         Flag_Illegal_Chage_Lib_file = True
-                        Read_CHW_Param_From_Library = 2
+                        Read_CHW_Param_From_Library = ciLibFileExists_But_it_is_Not_Valid
                     Else
-                        Read_CHW_Param_From_Library = 1
+                        Read_CHW_Param_From_Library = ciLibFileExists_And_Valid
                     End If
                 End If
 
@@ -350,9 +350,9 @@ Partial Public Class FrmRALLELIA
                 End If
                 If response = Windows.Forms.DialogResult.Cancel Then
                     ' 4 tells the caller the operator gave up on a locked file.
-                    Read_CHW_Param_From_Library = 4
+                    Read_CHW_Param_From_Library = ciLibFileExists_But_it_is_in_Use
                 Else
-                    Read_CHW_Param_From_Library = 2
+                    Read_CHW_Param_From_Library = ciLibFileExists_But_it_is_Not_Valid
                     Stop
                 End If
             End Try
@@ -363,7 +363,7 @@ Partial Public Class FrmRALLELIA
         ' This is reached only when the file does not exist, either at the start or at the time of
         ' a Retry.
         FileClose(LIB_file)
-        Read_CHW_Param_From_Library = 3
+        Read_CHW_Param_From_Library = ciLibFileDoesNotExists
 
     End Function
     Function Read_Line_from_File(ByVal iFL As Integer, ByVal Param_Name As String, ByRef CTRL As Control, ByVal sFormat As String) As String

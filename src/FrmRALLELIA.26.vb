@@ -26,7 +26,7 @@ Partial Public Class FrmRALLELIA
         NumberOfFilesFound = Read_CHW_Param_From_Library(Lib_file_Full_Name)
 
         Dim No_Action As DialogResult
-        If NumberOfFilesFound = 1 Then  'Library file for weigher exist and is valid
+        If NumberOfFilesFound = ciLibFileExists_And_Valid Then  'Library file for weigher exist and is valid
             LibraryParamDif = Are_Board_Param_The_Same_Lib_Param()
             If LibraryParamDif = 0 Then
                 Do_Operate_process_with_Outputs()
@@ -97,10 +97,10 @@ Partial Public Class FrmRALLELIA
         Else 'Library_file_is_not_valid
             ' Any result other than 2, 3 or 4 here takes no action and does not start the process.
             Select Case NumberOfFilesFound
-                Case 3 'there is no Library file with current Product name
+                Case ciLibFileDoesNotExists 'there is no Library file with current Product name
                     Save_CHW_Param_To_Library(Lib_file_Full_Name, 2)
                     Do_Operate_process_with_Outputs()
-                Case 2 'Libraey file is not valid (wrong format/checksum..)
+                Case ciLibFileExists_But_it_is_Not_Valid 'Libraey file is not valid (wrong format/checksum..)
                     Dim Crnt_DateTime As DateTime = Now
                     Dim AutoDT_Name As String = GetAutoDateTimeName(Crnt_DateTime)
                     Dim NewFilenameToSave As String = sCHW_Library_Dir_Path & "\" & "RenamedAs_" & txtMaterial_Name.Text & "_" & AutoDT_Name & ".txt"
@@ -122,7 +122,7 @@ Partial Public Class FrmRALLELIA
                     MessageBox.Show(MessageToShow, "Attention!!!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Are_data_changed(1)
                     Do_Operate_process_with_Outputs()
-                Case 4 'There more that one Library file with current Product name
+                Case ciLibFileExists_But_it_is_in_Use 'the Library file is used by another application
                     'this case we can not solve by the system and we have to behave more as advice than automaticaly.
                     Do_Operate_process_with_Outputs()
 
@@ -180,7 +180,7 @@ Partial Public Class FrmRALLELIA
     Public Sub Save_Last_Lib_Full_Name_File(ByVal sFileLibName As String)
         Dim fs As Integer
         Dim fileName As String
-        fileName = sAppl_Dir & "\" & "Last_Lib_File.txt"
+        fileName = sAppl_Dir & "\" & csCHW_Last_Library_File_Name
         fs = FreeFile()
         FileOpen(fs, fileName, OpenMode.Output)
         PrintLine(fs, sFileLibName)

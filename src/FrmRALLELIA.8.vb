@@ -757,7 +757,7 @@ restart_point:
                             ' The display, stability text, outputs, statistics and sorting run
                             ' only on every fifth numeric reading. The other four feed
                             ' Get_StAbility and Overflow_test, then skip to Next_cyc.
-                            If TestCounter Mod 5 = 0 Then
+                            If TestCounter Mod Show_frequency = 0 Then
                                 Dim f_Val As Single = sCurWgt
                                 DLED_CurWgt.Text = f_Val.ToString(gsCurResolutionFormat)
 

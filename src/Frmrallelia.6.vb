@@ -549,7 +549,7 @@ Partial Public Class FrmRALLELIA
         Me.btnSuspendResume.Name = "btnSuspendResume"
         Me.btnSuspendResume.Size = New System.Drawing.Size(60, 25)
         Me.btnSuspendResume.TabIndex = 165
-        Me.btnSuspendResume.Text = "Suspend"
+        Me.btnSuspendResume.Text = csSuspend
         Me.btnSuspendResume.Visible = False
         Me.txtWork.Location = New System.Drawing.Point(410, 216)
         Me.txtWork.Name = "txtWork"

@@ -223,7 +223,7 @@ Public Class frmKeyBoardC
         LbLErrMessage.Text = ""
 
 
-        For i = 0 To 15
+        For i = 0 To ciMaxSizeArrBtn_Num
             iNumberWidth(i) = iW
             iNumberHeight(i) = iH
             sNumberText(i) = i.ToString
@@ -343,7 +343,7 @@ Public Class frmKeyBoardC
         Dim i As Integer
 
         Init_ButtonsLocation()
-        For i = 0 To 15
+        For i = 0 To ciMaxSizeArrBtn_Num
             cmdNumber(i) = New Button
             With cmdNumber(i)
                 .Font = New Font("Tahoma", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
@@ -456,7 +456,7 @@ Public Class frmKeyBoardC
         If GlobalConsts.Virt_keyBoard_Numeric Then
             ' Checked after the insert, so the entry can reach 11 characters. The digit, point and
             ' minus keys then stay disabled until Del brings it back to 10 or fewer.
-            If iCurLen > 10 Then
+            If iCurLen > ciMaxLen Then
                 LbLErrMessage.Text = "Number string is too long"
                 LbLErrMessage.ForeColor = Color.Red
                 Do_Numbers_Enabled(False)
@@ -976,7 +976,7 @@ Public Class frmKeyBoardC
     Public Sub Do_Numbers_Enabled(ByVal FT As Boolean)
         ' Covers indices 0..10, the digits and the point. Left, Right, Del and Enter (11..14) stay
         ' usable so the entry can still be shortened.
-        For i As Integer = 0 To ciMaxLen  'Set Number, after 10 index Start Set "A"
+        For i As Integer = 0 To ciKeyPoint  'Set Number, after 10 index Start Set "A"
             cmdNumber(i).Enabled = FT
         Next
 

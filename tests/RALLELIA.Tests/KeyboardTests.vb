@@ -45,14 +45,14 @@ Public Class KeyboardTests
                 P.Ui(Sub() frmKeyBoard.Number_Click(i))
             Next
             Assert.Equal("3.5", P.Ui(Function() frmKeyBoard.txtDigNumber.Text))
-            P.Click(frmKeyBoard.cmdNumber(14))
+            P.Click(frmKeyBoard.cmdNumber(RALLELIA.frmKeyBoardC.ciKeyEnter))
             ProgramFixture.WaitFor(Function() Not P.Ui(Function() Flag_VirtualKeyBoard_is_Open), 5000)
             Assert.Equal("3.5", P.Ui(Function() P.Form.txtSP2.Text))
             Assert.Equal(Color.LightGray, P.Ui(Function() P.Form.txtSP2.BackColor))
             ' A log-file name of digits is kept as the name.
             P.Run("Click_Text_Box_String", P.Form.txtLogFileName, P.Ui(Function() P.Form.txtLogFileName.Parent))
             P.Ui(Sub() frmKeyBoard.txtDigNumber.Text = "12")
-            P.Ui(Sub() frmKeyBoard.Number_Click(14))
+            P.Ui(Sub() frmKeyBoard.Number_Click(RALLELIA.frmKeyBoardC.ciKeyEnter))
             Assert.Equal("12", P.Ui(Function() gsFile_Name_from_VKB))
             Assert.Equal("3.5", P.Ui(Function() P.Form.txtSP2.Text))
         Finally
