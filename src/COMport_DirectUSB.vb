@@ -69,8 +69,7 @@ Namespace Global.SDMan
 
         ''' <summary>Reads up to n bytes into InputStreamString; fewer when the line goes quiet.</summary>
         Public Function ReadCOM(ByVal n As Integer) As Integer
-            Dim d As Device = OpenDevice()
-            m_Input = d.Take(n, ReadTimeout, QuietTime)
+            m_Input = OpenDevice().Take(n, ReadTimeout, QuietTime)
             If m_Input.Length = 0 Then Throw New TimeoutException("Read Error: Timeout error")
             Return m_Input.Length
         End Function

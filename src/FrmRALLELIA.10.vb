@@ -97,9 +97,8 @@ Partial Public Class FrmRALLELIA
         Dim sResponse As String
         Try
             If IsNumeric2(txtBox.Text) Then
-                Dim xfBoard As Double = CDbl(txtBox.Text)
                 ' CInt rounds half to even: "2.5" sends 2, "3.5" sends 4.
-                Dim iParam As Integer = CInt(xfBoard)
+                Dim iParam As Integer = CInt(CDbl(txtBox.Text))
                 If iParam <> iOld_param Then
                     Write_ELRELIO_WIM(W_Command + iParam.ToString("0") + vbCr, LBLWork, "0", sResponse)
                     System.Threading.Thread.Sleep(iProgressBAR_Save_Delay)

@@ -121,27 +121,26 @@ Partial Public Class FrmRALLELIA
 
 
                 If temp_sng = 0 Then
-                    sngRound = CType(sngAbove, Single)
+                    sngRound = sngAbove
                 Else
                     If temp_sng > 0 Then
                         If temp_sng > (sngRound - IntPartA) Then
-                            sngRound = CType(IntPartA, Single)
+                            sngRound = IntPartA
                         Else
-                            sngRound = CType(sngAbove, Single)
+                            sngRound = sngAbove
                         End If
                     Else
 
 
                         If Math.Abs(temp_sng) > (sngBelow - sngRound) Then
-                            sngRound = CType(sngBelow, Single)
+                            sngRound = sngBelow
                         Else
-                            sngRound = CType(sngAbove, Single)
+                            sngRound = sngAbove
                         End If
                     End If
                 End If
 
-                temp_str = Format(sngRound, NewFormat)
-                strFinalStrain = temp_str & lastDigits
+                strFinalStrain = Format(sngRound, NewFormat) & lastDigits
 
             ' Resolutions not listed leave strFinalStrain as the caller passed it.
             Case Else
@@ -275,8 +274,7 @@ Partial Public Class FrmRALLELIA
         ' character long. Otherwise it keeps the value passed in.
         If Len(FinalResolution) > 1 Then
             If Mid(FinalResolution, 2, 1) = "." Then
-                Dim ncharA As String = New String("0"c, CInt(FinalDecimal))
-                FinalFormat = "0." & ncharA
+                FinalFormat = "0." & New String("0"c, CInt(FinalDecimal))
             End If
         Else
             FinalFormat = "0"
@@ -418,8 +416,7 @@ Partial Public Class FrmRALLELIA
 
             m_CommPort.ReadCOM(6)
 
-            Dim sb As String = m_CommPort.InputStreamString
-            Return sb
+            Return m_CommPort.InputStreamString
 
 
         Catch ext As Exception

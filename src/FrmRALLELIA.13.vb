@@ -540,18 +540,16 @@ Partial Public Class FrmRALLELIA
         sTemp = ResolutionCalib(iResolIndex)
         Me.LbLResolution.Text = sTemp
 
-        Me.LbLResolutionCap.Text = "Resolution = " & CStr(sTemp)
+        Me.LbLResolutionCap.Text = "Resolution = " & sTemp
 
         If IsNumeric2(sTemp) Then
-            Dim fTempRes, dTempRes As Single
             gfCurResolution = Convert.ToSingle(sTemp)
-            dTempRes = gfCurResolution
             fStableDeltaWeightMin = gfCurResolution
 
             ' For resolutions below 1, the last digit becomes 0 to build the format. For example,
             ' "0.05" gives "0.00" and 4 - 2 = 2 decimals, where the 2 is the leading zero and the
             ' dot. Resolutions of 1 or more use "0" and no decimals.
-            If dTempRes < 1 Then
+            If gfCurResolution < 1 Then
                 sCurResolutionFormat = sTemp.Substring(0, sTemp.Length - 1) + "0"
                 giResolutionDecSize = CStr(Len(sCurResolutionFormat) - 2) 'decimal dot does not counted 
 
@@ -651,8 +649,7 @@ Partial Public Class FrmRALLELIA
             sCard_version = GlobalConsts.m_CommPort.InputStreamString
 
             If sCard_version.IndexOf("ELRELIO-WIM") >= 0 Then
-                iTestResult = 5
-                Return iTestResult
+                Return 5
             Else
                 ' An empty reply throws here. That ends in DoStop, and the function returns 0.
                 sTemp = sCard_version.Substring(0, 1)

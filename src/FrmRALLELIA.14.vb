@@ -57,8 +57,7 @@ Partial Public Class FrmRALLELIA
         ' "0" selects normally closed and "1" normally open; any other value leaves both radio
         ' buttons as they are.
         Read_ELRELIO_WIM_TXTBOX(cASensorPolarityIndex, TxtSensorPolarityIndex, iSensorPolarityIndex, cDSensorPolarityIndex, "0")
-        Dim sPolarity As String = TxtSensorPolarityIndex.Text
-        Select Case sPolarity
+        Select Case TxtSensorPolarityIndex.Text
             Case "0"
                 RBNormalyClose.Checked = True
                 Select_SensorPolarity(RBNormalyClose)
@@ -201,8 +200,8 @@ Partial Public Class FrmRALLELIA
                 ' the CR is the echo the board should return, the part up to and including the CR
                 ' is sent first, and everything after the CR is sent afterwards as a second step.
                 sCMD_to_Resp = W_command.Substring(1, icmdSize - 1)
-                sCMD_New = W_command.Substring(0, CInt(icmdSize) + 1)
-                sRR_Read = W_command.Substring(CInt(icmdSize) + 1)
+                sCMD_New = W_command.Substring(0, icmdSize + 1)
+                sRR_Read = W_command.Substring(icmdSize + 1)
             End If
 
             icmdSize = W_command.Length + 1

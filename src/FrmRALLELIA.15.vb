@@ -212,8 +212,8 @@ Partial Public Class FrmRALLELIA
                     ' A reply can arrive in several reads. Each chunk is kept in Glob_sR(1..iG)
                     ' until a chunk holds a carriage return, and then the chunks are joined into
                     ' one line.
-                    iG += 1 : sR = m_CommPort.InputStreamString : Glob_sR(iG) = sR.Substring(0, iResult) : Dim index As Integer = sR.IndexOf(vbCr)
-                    If index >= 0 Then
+                    iG += 1 : sR = m_CommPort.InputStreamString : Glob_sR(iG) = sR.Substring(0, iResult)
+                    If sR.IndexOf(vbCr) >= 0 Then
                         sR3 = ""
                         For ik = 1 To iG : sR3 = sR3 + Glob_sR(ik) : Next ik
                     Else

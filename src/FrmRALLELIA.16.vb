@@ -100,7 +100,7 @@ Partial Public Class FrmRALLELIA
         ' The comparisons are strict, so a weight exactly on either limit counts as pass. An under
         ' or over item is also counted as a fail, which makes fail equal under plus over.
         If fResultWeight < fMinWgtLimit_Kg Then
-            fSumUnderT = fSumUnderT + CSng(fResultWeight)
+            fSumUnderT = fSumUnderT + fResultWeight
             iCounterUnderT = iCounterUnderT + 1
             fAverageUnderT = CSng(fSumUnderT / iCounterUnderT)
             LbLItemsUnderT.Text = CStr(iCounterUnderT)
@@ -108,7 +108,7 @@ Partial Public Class FrmRALLELIA
             LbLAverageUnderT.Text = fAverageUnderT.ToString(gsCurResolutionFormat)
 
             fEL_Lo = fResultWeight
-            fFailWeight = CSng(fResultWeight)
+            fFailWeight = fResultWeight
             fSumFailT = fSumFailT + fFailWeight
             iCounterFailT = iCounterFailT + 1
             fAverageFailT = CSng(fSumFailT / iCounterFailT)
@@ -117,7 +117,7 @@ Partial Public Class FrmRALLELIA
         Else
             If fResultWeight > fMaxWgtLimit_Kg Then
 
-                fSumOverT = fSumOverT + CSng(fResultWeight)
+                fSumOverT = fSumOverT + fResultWeight
                 iCounterOverT = iCounterOverT + 1
                 fAverageOverT = CSng(fSumOverT / iCounterOverT)
                 LbLItemsOverT.Text = CStr(iCounterOverT)
@@ -125,13 +125,13 @@ Partial Public Class FrmRALLELIA
 
                 fEL_HI = fResultWeight
                 fFailWeight = fResultWeight
-                fSumFailT = fSumFailT + CSng(fFailWeight)
+                fSumFailT = fSumFailT + fFailWeight
                 iCounterFailT = iCounterFailT + 1
                 fAverageFailT = CSng(fSumFailT / iCounterFailT)
                 LbLItemsFailT.Text = CStr(iCounterFailT)
                 LbLAverageFailT.Text = fAverageFailT.ToString(gsCurResolutionFormat)
             Else
-                fSumPassT = fSumPassT + CSng(fResultWeight)
+                fSumPassT = fSumPassT + fResultWeight
                 iCounterPassT = iCounterPassT + 1
                 fAveragePassT = CSng(fSumPassT / iCounterPassT)
                 LbLItemsPassT.Text = CStr(iCounterPassT)
@@ -234,7 +234,7 @@ Partial Public Class FrmRALLELIA
         ' and both indexes wrap to 0 at iMaxItemsLast, so only slots 0 to iMaxItemsLast-1 are
         ' used.
         Dim fOldestResultWgt As Single = CSng(fHistoryWeight(iYoungest_index))
-        fHistoryWeight(iYoungest_index) = CSng(fResultWeight)
+        fHistoryWeight(iYoungest_index) = fResultWeight
         Dim fnewOldestResultWgt As Single = CSng(fHistoryWeight(iYoungest_index))
         iYoungest_index = iYoungest_index + 1
         If iYoungest_index >= iMaxItemsLast Then
@@ -333,11 +333,11 @@ Partial Public Class FrmRALLELIA
         Dim newMainTargetWgtText As String
         Select Case Index
             Case 1
-                newMainTargetWgtText = System.Convert.ToString(txtSP1.Text)
+                newMainTargetWgtText = txtSP1.Text
             Case 2
-                newMainTargetWgtText = System.Convert.ToString(txtSP2.Text)
+                newMainTargetWgtText = txtSP2.Text
             Case 3
-                newMainTargetWgtText = System.Convert.ToString(txtSP3.Text)
+                newMainTargetWgtText = txtSP3.Text
         End Select
 
         GrCurrentSetpoint.BackColor = System.Drawing.Color.Red
@@ -535,7 +535,7 @@ Partial Public Class FrmRALLELIA
                 bReadAfterSave_Flag(i) = 1
                 ' The bar advances only while a full step still fits below Maximum.
                 If pbProgressBAR.Maximum - dPBval > pbProgressBAR.Value Then
-                    pbProgressBAR.Value += CSng(dPBval)
+                    pbProgressBAR.Value += dPBval
                 End If
 
 

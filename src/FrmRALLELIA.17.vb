@@ -424,8 +424,7 @@ Partial Public Class FrmRALLELIA
 
         ' The returned value goes through the resolution formatting, while the ring keeps the
         ' unformatted readings.
-        Dim ff As Single = CSng(Get_WeightInReosolutionFormat(Update_ExtFilter, giResolIndex))
-        Update_ExtFilter = Convert.ToSingle(ff)
+        Update_ExtFilter = CSng(Get_WeightInReosolutionFormat(Update_ExtFilter, giResolIndex))
 
     End Function
     Public Sub SaveArrayToFile2(ByVal iEnd As Int32)
@@ -491,9 +490,7 @@ Partial Public Class FrmRALLELIA
         Dim dt As DateTime = Now
         ' The time-stamped copy keeps each trace, since the fixed file is overwritten on the next
         ' save.
-        Dim s55 As String = "HG_" + GetAutoDateTimeName(dt) + ".txt"
-
-        COPY_Show_details_File(sFileName, s55)
+        COPY_Show_details_File(sFileName, "HG_" + GetAutoDateTimeName(dt) + ".txt")
 
         ShowLastHistGraph(sFileName)
 
@@ -509,7 +506,6 @@ Partial Public Class FrmRALLELIA
         Dim fAve As Single 'Average value
         Dim fSUM As Single
         Dim fSQADiF As Single
-        Dim fXX As Single
         Dim fF As Single
 
         Try
@@ -538,8 +534,7 @@ Partial Public Class FrmRALLELIA
                 fSQADiF += (fAve - LstbxHistoryWgt.Items(ixx - 1)) ^ 2
             Next
 
-            fXX = CSng(Math.Sqrt(fSQADiF / i_N))
-            Get_Deviation = fXX
+            Get_Deviation = CSng(Math.Sqrt(fSQADiF / i_N))
 
         Catch ex As Exception
             ' After an exception the function returns 0.

@@ -505,8 +505,7 @@ Partial Public Class FrmRALLELIA
         Do_Visible_CSP_RW_Toal_Fail_Log(True)
         btnSaveToBoard.Visible = False
         btnUnDoAllChanges.Visible = btnSaveToBoard.Visible
-        Dim sStr As String = "We (Northwind Scales) permanently improve our production.Please, welcome to our site http:\\northwind-scales.example to know about last our achievements. "
-        LbLAdvanced.Text = sStr
+        LbLAdvanced.Text = "We (Northwind Scales) permanently improve our production.Please, welcome to our site http:\\northwind-scales.example to know about last our achievements. "
         LbLAdvanced.Visible = False
         LbLAverJacobCap.Text = "Results"
         If iCurrApplStatus = ciApplStatusAdvanced_Start Then

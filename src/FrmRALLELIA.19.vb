@@ -366,8 +366,7 @@ Partial Public Class FrmRALLELIA
             Return iValue.ToString()
         Else
             Dim sSpaces As String = New String(" "c, iFormatSize - iLen)
-            Dim sResult As String = sSpaces & iValue.ToString()
-            Return sResult
+            Return sSpaces & iValue.ToString()
         End If
     End Function
 

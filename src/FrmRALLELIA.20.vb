@@ -22,20 +22,17 @@ Partial Public Class FrmRALLELIA
     ''' </summary>
     Sub Init_Directory(ByVal sPrefix As String, ByVal openFileDialog1 As Object)
 
-        Dim i As Integer = 2
-
         sLOG_Dir = Appldir & "\LOG"
 
 
         With openFileDialog1
             .InitialDirectory = sLOG_Dir
-            i = 1
             ' RestoreDirectory puts the process's current directory back after the dialog closes,
             ' so relative paths elsewhere are unaffected.
             .RestoreDirectory = True
             .Filter = "Log ChW files (Log*.txt)|Log*.txt|txt files (*.txt)|*.txt|All files (*.*)|*.*"
             ' FilterIndex is 1-based, so 1 selects the first filter, "Log*.txt".
-            .FilterIndex = i
+            .FilterIndex = 1
         End With
 
     End Sub

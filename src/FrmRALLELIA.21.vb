@@ -508,8 +508,7 @@ Partial Public Class FrmRALLELIA
             If ctrl.BackColor.Equals(System.Drawing.Color.LightGray) Then
                 Dim sTag As String = CStr(ctrl.Tag)
                 If IsNumeric2(sTag) Then
-                    Dim iVarTypeIndex As Integer = CInt(sTag)
-                    bReadAfterSave_Flag(iVarTypeIndex) = 1
+                    bReadAfterSave_Flag(CInt(sTag)) = 1
                 End If
             End If
         Next ctrl

@@ -95,14 +95,12 @@ Partial Public Class FrmRALLELIA
 
     Public Sub Show_MsgBox_Param_wereNotSavedToBoard()
         Dim Prev_tab_index2 As Integer
-        Dim vbres As DialogResult
         Prev_tab_index2 = TbC_CHW_Parameters.SelectedIndex
         ' Goes back to the tab the edits were made on while the question is shown. OK saves and
         ' returns to the tab the user chose; Cancel stays on the edited tab. Cancel is the default
         ' button, so Enter does not save.
         TbC_CHW_Parameters.SelectedIndex = Prev_tab_index
-        vbres = MessageBox.Show("Some parameters have changed. Do you want to save them?", "Attention!!!", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
-        If vbres = DialogResult.OK Then
+        If MessageBox.Show("Some parameters have changed. Do you want to save them?", "Attention!!!", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = DialogResult.OK Then
             Call Save_to_Board()
             TbC_CHW_Parameters.SelectedIndex = Prev_tab_index2
         Else
@@ -150,10 +148,7 @@ Partial Public Class FrmRALLELIA
         Dim TimeOutCounter As Integer
         Dim Resp As Integer
         Dim Indx As Integer
-        Dim sT As String
         Dim sRead4Graph As String
-
-        Dim Graph_file As String
 
 
         Dim sFuncName As String = "Do_Buffers_Array"
@@ -194,11 +189,10 @@ Partial Public Class FrmRALLELIA
                 Catch ex As Exception
                     sError = ex.Message
                     Add_to_ErrorLogFileName(sModule & " " & sFuncName & " " & sError)
-                    Graph_file = ex.Message
 
                     ' Only a timeout message counts as the end of data. The first two timeouts in
                     ' a row wait 100 ms times the count and read again.
-                    If Graph_file.IndexOf("Read Error: Timeout error") >= 0 Then
+                    If ex.Message.IndexOf("Read Error: Timeout error") >= 0 Then
                         TimeOutCounter = TimeOutCounter + 1
                         If TimeOutCounter < 3 Then
                             Delay(100 * TimeOutCounter)
@@ -208,11 +202,10 @@ Partial Public Class FrmRALLELIA
                             For i = 1 To iG
                                 sRead4Graph = sRead4Graph & Glob_sR(i)
                             Next
-                            sT = sRead4Graph.Trim(" "c)
                             ' The joined text is split at line feeds. The loops start at 1, so
                             ' element 0 (the text before the first line feed) is never trimmed,
                             ' and Resp is the last index handed to SaveArrayToFile2.
-                            Glob_sR4Graph = sT.Split(Chr(10))
+                            Glob_sR4Graph = sRead4Graph.Trim(" "c).Split(Chr(10))
                             Resp = Glob_sR4Graph.Length - 1
                             ' An oversized buffer is only logged; processing goes on with all
                             ' lines.
@@ -319,7 +312,7 @@ Partial Public Class FrmRALLELIA
         ResFac_s = sCard_version.Substring(0, 14)
         ' Pads the unit to 7 characters, so "kg" becomes "kg     ". A unit longer than 7
         ' characters gives a negative count and throws.
-        Main_Product_parameters = Cbx_Unit.Text & New String(CChar(" "), 7 - Cbx_Unit.Text.Length)
+        Main_Product_parameters = Cbx_Unit.Text & New String(" "c, 7 - Cbx_Unit.Text.Length)
 
         PrintLine(iFnum2, "Scanned: ")
         PrintLine(iFnum2, "Versions: Monitor-V3.03, Card-Version /Card: " & ResFac_s)
@@ -521,7 +514,6 @@ Partial Public Class FrmRALLELIA
     Public Function Get_fValue_After_Char(ByVal str As String) As String
         Dim Indx As Integer
         Dim Val1 As Single
-        Dim sfs As String
         Dim sFuncName As String = "Get_fValue_After_Char"
         Dim sError As String
         Dim sVal As String
@@ -542,8 +534,7 @@ Partial Public Class FrmRALLELIA
             Else
                 Val1 = 0
             End If
-            sfs = Val1
-            Return sfs
+            Return CStr(Val1)
         Catch ex As Exception
             sError = ex.Message
             Add_to_ErrorLogFileName(sModule & " " & sFuncName & " " & sError)

@@ -65,7 +65,7 @@ Partial Public Class FrmRALLELIA
                     ' This guards the index again before it drives the setpoint selection.
                     ' Anything outside 1 to 3 falls back to setpoint 1.
                     If iTemp < 1 Or iTemp > 3 Then
-                        iTemp = CInt("1")
+                        iTemp = 1
                         Me.txtSetPoint_index.Text = CStr(iTemp)
                     End If
                     Select_Start_Setpoint_2(iTemp)

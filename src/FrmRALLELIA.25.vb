@@ -147,9 +147,7 @@ Partial Public Class FrmRALLELIA
 			' character. Otherwise txtMaterial_Name keeps its old text.
 			iInd = FileFromBrowse.LastIndexOf("\") + 1
 			If iInd > 1 Then
-				Dim FileName As String
-				FileName = FileFromBrowse.Substring(iInd)
-				txtMaterial_Name.Text = FileName
+				txtMaterial_Name.Text = FileFromBrowse.Substring(iInd)
 				Dim DirPath As String
 				DirPath = FileFromBrowse.Substring(0, iInd - 1)
 			End If
@@ -169,10 +167,8 @@ Partial Public Class FrmRALLELIA
 	''' it invalid.
 	''' </summary>
 	Public Function Invalid_LibName() As Boolean
-		Dim StrCheckFileName As String
 		Dim InvalidFileName As Boolean = False
-		StrCheckFileName = Is_FileName_Valid(txtMaterial_Name.Text)
-		If StrCheckFileName <> txtMaterial_Name.Text Then
+		If Is_FileName_Valid(txtMaterial_Name.Text) <> txtMaterial_Name.Text Then
 			InvalidFileName = True
 		End If
 

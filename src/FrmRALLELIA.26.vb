@@ -101,8 +101,7 @@ Partial Public Class FrmRALLELIA
                     Save_CHW_Param_To_Library(Lib_file_Full_Name, 2)
                     Do_Operate_process_with_Outputs()
                 Case ciLibFileExists_But_it_is_Not_Valid 'Libraey file is not valid (wrong format/checksum..)
-                    Dim Crnt_DateTime As DateTime = Now
-                    Dim AutoDT_Name As String = GetAutoDateTimeName(Crnt_DateTime)
+                    Dim AutoDT_Name As String = GetAutoDateTimeName(Now)
                     Dim NewFilenameToSave As String = sCHW_Library_Dir_Path & "\" & "RenamedAs_" & txtMaterial_Name.Text & "_" & AutoDT_Name & ".txt"
                     FileCopy(Lib_file_Full_Name, NewFilenameToSave)
                     Save_CHW_Param_To_Library(Lib_file_Full_Name, 2)
@@ -568,7 +567,6 @@ Partial Public Class FrmRALLELIA
 
         Dim i, k As Integer
         Dim PosValue As Integer
-        Dim ValueResponse As String
         Dim iTry As Integer
         Dim iCommandNumberLen As Integer
 
@@ -583,8 +581,7 @@ Partial Public Class FrmRALLELIA
                 i = sResponse.Length
                 If StrComp(sResponse.Substring(0, iCommandNumberLen), R_command_number) = 0 Then
                     k = sResponse.LastIndexOf(vbCr)
-                    ValueResponse = sResponse.Substring(iCommandNumberLen + 1, k - 1 - iCommandNumberLen)
-                    sResponse = ValueResponse
+                    sResponse = sResponse.Substring(iCommandNumberLen + 1, k - 1 - iCommandNumberLen)
                     PosValue = sResponse.IndexOf(".")
                     If PosValue > 0 Then
                         If DecSym <> "." Then
@@ -635,15 +632,13 @@ Partial Public Class FrmRALLELIA
         Dim iAndMask As Integer = &HFF
         Dim i As Integer
         Dim iAnd As Integer
-        Dim i_Char As Integer
         Dim sComponent As String = ""
 
         i = 0
         While i <= 2
             iAnd = iAndSource And iAndMask
             If iAnd <> 0 Then
-                i_Char = CInt(iAnd)
-                sComponent = Chr(i_Char) + sComponent
+                sComponent = Chr(iAnd) + sComponent
                 iAndSource = iAndSource >> 8
             End If
             i = i + 1

@@ -122,12 +122,9 @@ Partial Public Class FrmRALLELIA
     End Function
 
     Public Sub Set_BackColor_for_RB_SP()
-        Dim sIndex As String
-        sIndex = txtSetPoint_index.Text
-
         ' Only the selected button is greyed; the others are not reset here. An index other than 1
         ' to 3 changes nothing.
-        Select Case sIndex
+        Select Case txtSetPoint_index.Text
             Case "1" : RB_SP1_is_Active.BackColor = Color.LightGray
             Case "2" : RB_SP2_is_Active.BackColor = Color.LightGray
             Case "3" : RB_SP3_is_Active.BackColor = Color.LightGray

@@ -12,9 +12,7 @@ Partial Public Class FrmRALLELIA
         Me.Text = sApplicationName
         Dim result As DialogResult
         Dim k As Integer
-        Dim ReturnedString As String
         Dim sHighSpeedReply As String
-        Dim sVersion As String
         Dim sAskPassword As String
 
 
@@ -48,10 +46,9 @@ Partial Public Class FrmRALLELIA
         Create_ErrorLogFileName()
         Me.Visible = False
 
-        ReturnedString = GlobalConsts.GetOSVersion()
         ' Driver detection runs only on WinXP; every other OS goes straight to the serial-port
         ' driver type.
-        If ReturnedString = "WinXP" Then
+        If GlobalConsts.GetOSVersion() = "WinXP" Then
             Driver_TYPE = GetELRELIO_Driver_Type()
         Else
             Driver_TYPE = "COM"
@@ -183,8 +180,7 @@ exit_from_if_1:
         ' The version sits right after the 13-character prefix "ELRELIO-WIM/V". Substring(13, 4)
         ' needs at least 17 characters, and its four characters become fCard_version.
         If ii >= 4 Then
-            sVersion = sCard_version.Substring(13, 4)
-            fCard_version = Convert.ToSingle(sVersion)
+            fCard_version = Convert.ToSingle(sCard_version.Substring(13, 4))
         Else
             'Not ELRELIO-WIM/Vn
             MessageBox.Show("This application does not support this board." + Chr(13) + Chr(10) + _
@@ -719,9 +715,7 @@ restart_point:
 
                     If UserClickedSetPoint_Flag Then
                         SPCurrIndex = SPCurrIndex
-                        Dim FlagON As Boolean
-                        FlagON = SPchecked
-                        If FlagON Then
+                        If SPchecked Then
                             Do_Output_On(CByte(SPCurrIndex))
                         Else
                             Do_Output_Off(CByte(SPCurrIndex))
@@ -838,11 +832,9 @@ Next_cyc:
 
 
     Private Sub CommunicationTest(ByVal exp As Exception)
-        Dim ValidString As String
         Dim Index As Integer
 
-        ValidString = exp.Message
-        Index = ValidString.IndexOf("Write Error - Bytes Written ")
+        Index = exp.Message.IndexOf("Write Error - Bytes Written ")
         If Index > 0 Then
             MessageBox.Show("Card not connected", "Attention!!!", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End

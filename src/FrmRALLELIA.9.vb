@@ -151,10 +151,7 @@ Partial Public Class FrmRALLELIA
             If sResponse.Length > j AndAlso sResponse.Substring(0, j) = ELRELIO_Command_ID AndAlso sResponse.LastIndexOf(vbCr) > j Then
 
                 p2 = sResponse.LastIndexOf(vbCr)
-                Dim szResTemp As String = sResponse.Substring(j + 1, p2 - 1 - j)
-
-                sResponse = sResponse.Substring(j + 1)
-                sResponse = szResTemp
+                sResponse = sResponse.Substring(j + 1, p2 - 1 - j)
 
                 ' A '.' in the reply is swapped for the locale separator so Convert.ToSingle
                 ' parses it under the current culture. A '.' at index 0 is left as is.
@@ -727,8 +724,7 @@ Partial Public Class FrmRALLELIA
 
 
             If IsNumeric2(txtBox.Text) Then
-                Dim f As Single = Convert.ToSingle(txtBox.Text)
-                Dim fp As Single = Convert.ToSingle(f)
+                Dim fp As Single = Convert.ToSingle(txtBox.Text)
 
                 ' Both limits are inclusive.
                 If fp >= min And fp <= max Then

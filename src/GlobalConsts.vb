@@ -178,9 +178,8 @@ Namespace Global.CommunicationGlobals
 
         ''' <summary>Asks before leaving; True = leave.</summary>
         Public Function gWarningBeforeExit(ByVal frm As Form, ByVal sText As String) As Boolean
-            Dim r As DialogResult = MessageBox.Show(frm, sAreUsureUwant2ExitFromLCW & sText, "Attention!!!",
-                MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
-            Return r = DialogResult.Yes
+            Return MessageBox.Show(frm, sAreUsureUwant2ExitFromLCW & sText, "Attention!!!",
+                MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = DialogResult.Yes
         End Function
 
         Public Function GetOSVersion() As String

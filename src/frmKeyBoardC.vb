@@ -905,13 +905,11 @@ Public Class frmKeyBoardC
             Next
 
             If Virt_keyBoard_Numeric Then
-                Dim tmp As Single = cmdNumber(ciMaxSizeArrBtn_Num).Top + 2 * cmdNumber(ciMaxSizeArrBtn_Num).Height
-                Me.Height = CInt(tmp)
+                Me.Height = cmdNumber(ciMaxSizeArrBtn_Num).Top + 2 * cmdNumber(ciMaxSizeArrBtn_Num).Height
 
             Else
                 ' Text mode: 336 + 2 * 41 = 418.
-                Dim tmp As Single = cmdNumber(ciMaxSizeArrBtn).Top + 2 * cmdNumber(ciMaxSizeArrBtn).Height
-                Me.Height = CInt(tmp)
+                Me.Height = cmdNumber(ciMaxSizeArrBtn).Top + 2 * cmdNumber(ciMaxSizeArrBtn).Height
 
                 'Shift button 
                 ChkShift.Visible = True
