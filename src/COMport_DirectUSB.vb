@@ -51,13 +51,13 @@ Namespace Global.SDMan
             m_Device = Nothing
         End Sub
 
-        Private Function OpenDevice() As Device
+        Private Function OpenedDevice() As Device
             If m_Device Is Nothing OrElse m_Device.Dead Then Throw New InvalidOperationException("Please initialize and open port before using this method")
             Return m_Device
         End Function
 
         Public Sub WriteCOM(ByVal sText As String)
-            Dim d As Device = OpenDevice()
+            Dim d As Device = OpenedDevice()
             Dim b() As Byte = Text.Encoding.ASCII.GetBytes(sText)
             Try
                 d.Writer.Write(b, 0, b.Length)
@@ -69,7 +69,7 @@ Namespace Global.SDMan
 
         ''' <summary>Reads up to n bytes into InputStreamString; fewer when the line goes quiet.</summary>
         Public Function ReadCOM(ByVal n As Integer) As Integer
-            m_Input = OpenDevice().Take(n, ReadTimeout, QuietTime)
+            m_Input = OpenedDevice().Take(n, ReadTimeout, QuietTime)
             If m_Input.Length = 0 Then Throw New TimeoutException("Read Error: Timeout error")
             Return m_Input.Length
         End Function

@@ -143,7 +143,7 @@ Partial Public Class FrmRALLELIA
     Public Sub If_fParam_is_New_Then_Save_to_Board(ByVal txtBox As System.Windows.Forms.TextBox, ByVal fOld_param As Single, ByVal W_Command As String, ByVal pbProgressBAR As System.Windows.Forms.ProgressBar)
 
         Dim sResponse As String
-        Dim iOldAddress As Integer
+        Dim iParamAddress As Integer
         If IsNumeric2(txtBox.Text) Then
             Dim fBoard As Single = Convert.ToSingle(txtBox.Text)
             Dim fParam As Single = fOld_param
@@ -167,12 +167,12 @@ Partial Public Class FrmRALLELIA
                     ' W_Command holds the address between its first character and the first CR.
                     ' Substring(1, index) also takes that CR, which Convert.ToInt32 accepts as
                     ' trailing white space. Example: "W12" & vbCr gives index 3 and address 12.
-                    iOldAddress = Convert.ToInt32(W_Command.Substring(1, index))
-                    toolTip1.SetToolTip(txtBox, csParameter_address & iOldAddress)
+                    iParamAddress = Convert.ToInt32(W_Command.Substring(1, index))
+                    toolTip1.SetToolTip(txtBox, csParameter_address & iParamAddress)
                 End If
-                ' If W_Command has no CR past position 1, iOldAddress stays 0 and slot 0 is the
+                ' If W_Command has no CR past position 1, iParamAddress stays 0 and slot 0 is the
                 ' one flagged for read-back.
-                bReadAfterSave_Flag(iOldAddress) = 1
+                bReadAfterSave_Flag(iParamAddress) = 1
                 ' The bar moves only while a full dPBval step still fits below Maximum, so this
                 ' routine never sets Value to Maximum or past it.
                 If (pbProgressBAR.Maximum - dPBval) > pbProgressBAR.Value Then pbProgressBAR.Value += dPBval
@@ -368,9 +368,9 @@ Partial Public Class FrmRALLELIA
                 Try
                     Me.Refresh()
                     F_SEL_PRT.Refresh()
-                    If zast IsNot Nothing Then
-                        zast.ProgressBar1.Visible = True
-                        zast.ProgressBar1.Value = 0.04 * zast.ProgressBar1.Maximum
+                    If SplashForm IsNot Nothing Then
+                        SplashForm.ProgressBar1.Visible = True
+                        SplashForm.ProgressBar1.Value = 0.04 * SplashForm.ProgressBar1.Maximum
                     End If
 
                     ' "t" goes out once, 200 ms before the first "x".
@@ -412,9 +412,9 @@ Partial Public Class FrmRALLELIA
                         End If
                     End While
 
-                    If zast IsNot Nothing Then
-                        zast.ProgressBar1.Visible = True
-                        zast.ProgressBar1.Value = 0.1 * zast.ProgressBar1.Maximum
+                    If SplashForm IsNot Nothing Then
+                        SplashForm.ProgressBar1.Visible = True
+                        SplashForm.ProgressBar1.Value = 0.1 * SplashForm.ProgressBar1.Maximum
                     End If
 
                 Catch exp As Exception
@@ -488,13 +488,13 @@ Partial Public Class FrmRALLELIA
     ''' Exit_From_XXX_mode.
     ''' </summary>
     Private Function Test_1st_Char(ByVal Card_Response As String) As Integer
-        Dim xx As Integer
-        Dim x As String
+        Dim iExitResult As Integer
+        Dim sFirstChar As String
 
         If Card_Response.Length >= 1 Then
             Try
-                x = Card_Response.Substring(0, 1)
-                If Asc(x) = 10 Then
+                sFirstChar = Card_Response.Substring(0, 1)
+                If Asc(sFirstChar) = 10 Then
                     Return -10
                 End If
             Catch exp As Exception
@@ -502,42 +502,42 @@ Partial Public Class FrmRALLELIA
 
             End Try
         End If
-        ' With an empty Card_Response, x stays Nothing, matches no letter and goes to Case Else.
+        ' With an empty Card_Response, sFirstChar stays Nothing, matches no letter and goes to Case Else.
         ' sCard_version must be long enough for each Substring below (9 characters for "S" and
         ' "F", 10 for Case Else), or the call throws.
-        Select Case x
+        Select Case sFirstChar
             Case "S"
-                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 9), "Sort-mode")
+                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 9), "Sort-mode")
 
             Case "W"
-                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Wim-mode")
+                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Wim-mode")
 
             ' The "C" modes are tried in this order. A result of 3 means the prefix was not found,
             ' so the next mode is tried.
             Case "C"
-                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Cow-mode")
-                If xx = 3 Then
-                    xx = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CW-mode")
-                    If xx = 3 Then
-                        xx = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "Catch-mode")
-                        If xx = 3 Then
-                            xx = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CHW-mode")
-                            If xx = 3 Then
-                                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CAW-mode")
+                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Cow-mode")
+                If iExitResult = 3 Then
+                    iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CW-mode")
+                    If iExitResult = 3 Then
+                        iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "Catch-mode")
+                        If iExitResult = 3 Then
+                            iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CHW-mode")
+                            If iExitResult = 3 Then
+                                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CAW-mode")
                             End If
                         End If
                     End If
                 End If
             Case "F"
-                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 9), "Fill-mode")
+                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 9), "Fill-mode")
 
             Case "L", "E"
                 If sCard_version.Substring(0, 11) = "ELRELIO-WIM" Then
-                    xx = 9
+                    iExitResult = 9
                 ElseIf sCard_version.Substring(0, 3) = "Liw" Then
-                    xx = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Liw-mode")
+                    iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Liw-mode")
                 Else
-                    xx = -9
+                    iExitResult = -9
                 End If
             Case Else
                 ' When "Wim-mode" sits at offset 2, the message is shown and End stops the whole
@@ -551,7 +551,7 @@ Partial Public Class FrmRALLELIA
 
 
         End Select
-        Return xx
+        Return iExitResult
 
     End Function
 
@@ -560,13 +560,13 @@ Partial Public Class FrmRALLELIA
     ''' Else.
     ''' </summary>
     Private Function Test_1st_Char_old(ByVal Card_Response As String) As Integer
-        Dim xx As Integer
-        Dim x As String
+        Dim iExitResult As Integer
+        Dim sFirstChar As String
 
         If Card_Response.Length >= 1 Then
             Try
-                x = Card_Response.Substring(0, 1)
-                If Asc(x) = 10 Then
+                sFirstChar = Card_Response.Substring(0, 1)
+                If Asc(sFirstChar) = 10 Then
                     Return -10
                 End If
             Catch exp As Exception
@@ -574,23 +574,23 @@ Partial Public Class FrmRALLELIA
 
             End Try
         End If
-        Select Case x
+        Select Case sFirstChar
             Case "W"
-                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Wim-mode")
+                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Wim-mode")
 
             Case "C"
-                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Cow-mode")
-                If xx = 3 Then
-                    xx = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CW-mode")
+                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 8), "Cow-mode")
+                If iExitResult = 3 Then
+                    iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 7), "CW-mode")
                 End If
             Case "F"
-                xx = Exit_From_XXX_mode(sCard_version.Substring(0, 9), "Fill-mode")
+                iExitResult = Exit_From_XXX_mode(sCard_version.Substring(0, 9), "Fill-mode")
 
             Case "L"
                 If sCard_version.Substring(0, 8) = "ELRELIO-WIM" Then
-                    xx = 9
+                    iExitResult = 9
                 Else
-                    xx = -9
+                    iExitResult = -9
                 End If
             Case Else
                 If sCard_version.Substring(2, 8) = "Wim-mode" Then
@@ -602,12 +602,12 @@ Partial Public Class FrmRALLELIA
 
 
         End Select
-        Return xx
+        Return iExitResult
 
     End Function
 
     ''' <summary>
-    ''' Both bars are clamped at Maximum, and zast's bar is hidden once it would pass Maximum. zast
+    ''' Both bars are clamped at Maximum, and SplashForm's bar is hidden once it would pass Maximum. SplashForm
     ''' must be set here, unlike in Exit_From_XXX_mode, which checks it for Nothing.
     ''' </summary>
     Private Sub Add_Step_Show_ProgrBar(ByVal add_x As Integer)
@@ -616,11 +616,11 @@ Partial Public Class FrmRALLELIA
         Else
             F_SEL_PRT.ProgressBar1.Value += add_x
         End If
-        If zast.ProgressBar1.Value + add_x > zast.ProgressBar1.Maximum Then
-            zast.ProgressBar1.Value = zast.ProgressBar1.Maximum
-            zast.ProgressBar1.Visible = False
+        If SplashForm.ProgressBar1.Value + add_x > SplashForm.ProgressBar1.Maximum Then
+            SplashForm.ProgressBar1.Value = SplashForm.ProgressBar1.Maximum
+            SplashForm.ProgressBar1.Visible = False
         Else
-            zast.ProgressBar1.Value += add_x
+            SplashForm.ProgressBar1.Value += add_x
         End If
     End Sub
 

@@ -148,7 +148,7 @@ Partial Public Class FrmRALLELIA
   ''' appended as a character. The L itself is not appended, because the append runs before the
   ''' arming check.
   ''' </summary>
-  Private Sub Control_KeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
+  Private Sub Control_KeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
     Dim KeyCode As Integer
     ' Static, so the value survives between key presses. The first Ctrl+B over GrPortName clears
     ' the tip and the second shows the baud rate, alternating after that.
@@ -291,7 +291,7 @@ Partial Public Class FrmRALLELIA
     End If
   End Sub
   Private Sub FrmELRELIO_WIM_SETTINGS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-    Control_KeyUp(e)
+    Control_KeyDown(e)
   End Sub
   Private Sub GrPortName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
   End Sub
@@ -369,7 +369,7 @@ Partial Public Class FrmRALLELIA
   Private Function Are_data_With_Yellow_BC() As Boolean
     Dim ctrl As Windows.Forms.Control
     Dim Strmsg As String
-    Dim iwiat As Integer = 0
+    Dim iYellowCount As Integer = 0
     Strmsg = ""
 
     Call Do_mm_button_Enabled(btnUnDoAllChanges, False)
@@ -382,7 +382,7 @@ Partial Public Class FrmRALLELIA
       Else
         ctrl.Text = "???"
         ctrl.Text = sname
-        iwiat += 1
+        iYellowCount += 1
         Strmsg = lblErrMessage.Text
       End If
     Next
@@ -392,7 +392,7 @@ Partial Public Class FrmRALLELIA
     If strmsg <> "" Then
       lblErrMessage.Visible = True
       ' A single bad field keeps its own message; two or more get the generic range message.
-      If iwiat = 1 Then
+      If iYellowCount = 1 Then
         lblErrMessage.Text = strmsg
       Else
         lblErrMessage.Text = ("Value out of range (See corresponding tip)")
@@ -612,14 +612,14 @@ Partial Public Class FrmRALLELIA
       ' Other text fields are disabled, and then only the two conflicting ones are re-enabled, so
       ' only those can be edited.
       Call Do_txt_enabled(False)
-      Dim s12 As String
+      Dim sRelation As String
       If f1 < f2 Then
-        s12 = " < "
+        sRelation = " < "
       Else
-        s12 = " = "
+        sRelation = " = "
       End If
       ' For example "Zero Max < Zero Min", built from the two label texts.
-      lblErrMessage.Text = LbLHiContr.Text & s12 & LblLoContr.Text
+      lblErrMessage.Text = LbLHiContr.Text & sRelation & LblLoContr.Text
       lblErrMessage.Visible = True
 
       ErrorHiControl = txtHiContr

@@ -39,18 +39,18 @@ Partial Public Class FrmRALLELIA
         ' strFinalResolution is in codes from 1 to 20,001
 
         ' Initialising:
-        Dim ByteCnt As Byte = FinalDecimal
+        Dim bytDecimals As Byte = FinalDecimal
         Dim LastDigit As Byte
         Dim temp_str As String
-        Dim IntPartA As Single
+        Dim sngBase As Single
         Dim sngRound As Single
 
 
-        Dim u_n As Integer
+        Dim iFloorScale As Integer
         Dim indexResol As Byte
         Dim halfResol As String
 
-        Dim temp_sng, sngBelow, sngAbove As Single
+        Dim temp_sng, sngBasePlus2, sngBasePlus1 As Single
 
 
         ' Decimal codes 10 to 15 mean the value is divided by 10^(code-10) and has no decimals.
@@ -59,7 +59,7 @@ Partial Public Class FrmRALLELIA
         Else
             ' StartDecimal = 10, ..., 15
             indexResol = CType((StartDecimal - 10), Byte)
-            ByteCnt = 0
+            bytDecimals = 0
             sngStrain = CType(sngStrain / (10 ^ indexResol), Single)
         End If
 
@@ -90,52 +90,52 @@ Partial Public Class FrmRALLELIA
 
                 strFinalStrain = Format(sngRound, NewFormat) & lastDigits
 
-            ' Step-of-five rounding. The value is floored to a base (IntPartA), then the nearest
+            ' Step-of-five rounding. The value is floored to a base (sngBase), then the nearest
             ' of the base, base plus one step and base plus two steps is picked. A tie goes to
-            ' base plus one step (sngAbove). sngBelow holds the higher candidate.
+            ' base plus one step (sngBasePlus1). sngBasePlus2 holds the higher candidate.
             Case "0.0005", "0.005", "0.05", "0.5", "5", "0.050", "0.500"
 
                 sngRound = sngStrain
 
 
-                If ByteCnt <> 0 Then
+                If bytDecimals <> 0 Then
 
-                    ' Example: resolution "0.05" with ByteCnt 2 gives "105" / 10 = 10.5, and CInt
+                    ' Example: resolution "0.05" with bytDecimals 2 gives "105" / 10 = 10.5, and CInt
                     ' rounds this to even, so 10. The base is then the value floored to 0.1: for
                     ' 1.23, the candidates are 1.2, 1.25 and 1.3, and 1.25 is chosen.
-                    u_n = CInt(CDbl("1" & Right_VB7(strFinalResolution, ByteCnt)) / 10)
-                    IntPartA = (Int(sngRound * u_n)) / u_n
+                    iFloorScale = CInt(CDbl("1" & Right_VB7(strFinalResolution, bytDecimals)) / 10)
+                    sngBase = (Int(sngRound * iFloorScale)) / iFloorScale
                 Else
 
 
-                    ' ByteCnt is 0 here, so u_n is always 10 and the base is a multiple of 10. For
+                    ' bytDecimals is 0 here, so iFloorScale is always 10 and the base is a multiple of 10. For
                     ' example, 37 gives 30.
-                    u_n = CInt(10 ^ (ByteCnt + 1))
-                    IntPartA = (Int(sngRound / u_n)) * u_n
+                    iFloorScale = CInt(10 ^ (bytDecimals + 1))
+                    sngBase = (Int(sngRound / iFloorScale)) * iFloorScale
                 End If
 
-                sngAbove = CType(IntPartA + Val(strFinalResolution), Single)
-                sngBelow = CType(IntPartA + (2 * Val(strFinalResolution)), Single)
+                sngBasePlus1 = CType(sngBase + Val(strFinalResolution), Single)
+                sngBasePlus2 = CType(sngBase + (2 * Val(strFinalResolution)), Single)
 
-                temp_sng = CType(sngAbove - sngRound, Single)
+                temp_sng = CType(sngBasePlus1 - sngRound, Single)
 
 
                 If temp_sng = 0 Then
-                    sngRound = sngAbove
+                    sngRound = sngBasePlus1
                 Else
                     If temp_sng > 0 Then
-                        If temp_sng > (sngRound - IntPartA) Then
-                            sngRound = IntPartA
+                        If temp_sng > (sngRound - sngBase) Then
+                            sngRound = sngBase
                         Else
-                            sngRound = sngAbove
+                            sngRound = sngBasePlus1
                         End If
                     Else
 
 
-                        If Math.Abs(temp_sng) > (sngBelow - sngRound) Then
-                            sngRound = sngBelow
+                        If Math.Abs(temp_sng) > (sngBasePlus2 - sngRound) Then
+                            sngRound = sngBasePlus2
                         Else
-                            sngRound = sngAbove
+                            sngRound = sngBasePlus1
                         End If
                     End If
                 End If
@@ -149,7 +149,7 @@ Partial Public Class FrmRALLELIA
 
         ' With no decimals, any result whose integer part prints as "0" collapses to a single "0".
         ' This includes "0" followed by lastDigits, such as "000".
-        If ByteCnt = 0 Then   'no Decimals
+        If bytDecimals = 0 Then   'no Decimals
             If Left_VB7(strFinalStrain, 1) = "0" Then
                 strFinalStrain = "0"
             End If
@@ -537,10 +537,10 @@ Partial Public Class FrmRALLELIA
             ' The counter rises twice per pass, so after three passes without "OK" the function
             ' returns False.
             cnterrcount += 1
-            Dim noB As Integer
+            Dim iBytesRead As Integer
             Dim strOutput As String
             Try
-                noB = m_CommPort.ReadCOM(220)
+                iBytesRead = m_CommPort.ReadCOM(220)
                 strOutput = m_CommPort.InputStreamString
 
                 ' "-mode" or "OK" must appear after the first character to count. A read error
@@ -669,10 +669,10 @@ Partial Public Class FrmRALLELIA
 
             Application.DoEvents()
             cnterrcount += 1
-            Dim noB As Integer
+            Dim iBytesRead As Integer
             Dim strOutput As String
             Try
-                noB = m_CommPort.ReadCOM(220)
+                iBytesRead = m_CommPort.ReadCOM(220)
 
 
                 strOutput = m_CommPort.InputStreamString

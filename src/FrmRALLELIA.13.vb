@@ -260,7 +260,7 @@ Partial Public Class FrmRALLELIA
     Public Sub CreateItemsForConMenu()
         Dim i As Integer
         Dim CBS As CheckState
-        Dim iStop, iRs485Address As Integer
+        Dim iStop, iMenuIndex As Integer
 
         iFirstRS485Address = iFirstRS485Address
         iPrev_RS485Address = iFirstRS485Address
@@ -274,10 +274,10 @@ Partial Public Class FrmRALLELIA
                 ' found at MenuItem64(address - 1).
                 MenuItem64(i) = New MenuItem
                 ContextMenuSelectAddress.MenuItems.AddRange(New MenuItem() {Me.MenuItem64(i)})
-                ' iRs485Address starts at 0, the default for a local Integer, so the created items
+                ' iMenuIndex starts at 0, the default for a local Integer, so the created items
                 ' are indexed in the order they are added.
-                MenuItem64(i).Index = iRs485Address
-                iRs485Address = iRs485Address + 1
+                MenuItem64(i).Index = iMenuIndex
+                iMenuIndex = iMenuIndex + 1
                 MenuItem64(i).Text = "RS485->" & CStr(i + 1)
 
                 If i + 1 = iFirstRS485Address Then iStop = i
@@ -471,9 +471,9 @@ Partial Public Class FrmRALLELIA
 
 
         Me.ProgressBar1.Value = 0.7 * Me.ProgressBar1.Maximum
-        If Not (zast Is Nothing) Then
-            zast.ProgressBar1.Visible = True
-            zast.ProgressBar1.Value = 0.95 * zast.ProgressBar1.Maximum
+        If Not (SplashForm Is Nothing) Then
+            SplashForm.ProgressBar1.Visible = True
+            SplashForm.ProgressBar1.Value = 0.95 * SplashForm.ProgressBar1.Maximum
             GlobalConsts.Delay(200)
         End If
 

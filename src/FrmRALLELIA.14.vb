@@ -9,8 +9,8 @@ Partial Public Class FrmRALLELIA
         LbLMinWgtLimitUnit.Text = LbLUnit.Text
         LbLMaxWgtLimitUnit.Text = LbLUnit.Text
 
-        zast.ProgressBar1.Value = 0
-        zast.ProgressBar1.Visible = True
+        SplashForm.ProgressBar1.Value = 0
+        SplashForm.ProgressBar1.Visible = True
         GrSetpoints.Text = "Setpoints defined by Inputs3,(" & LbLUnit.Text & ")"
         GrTare.Text = "Tare (" & LbLUnit.Text & ")"
 
@@ -186,8 +186,8 @@ Partial Public Class FrmRALLELIA
     Sub Write_ELRELIO_WIM4(ByVal W_command As String, ByVal txtControl As Control, ByVal sResponseFormat As String, ByRef sResponse As String)
         Try
             Dim icmdSize As Integer
-            Dim j0 As Integer
-            Dim s1 As String
+            Dim iEchoLen As Integer
+            Dim sValue As String
             Dim Reapeat_no As Integer = 0
             Dim sCMD_New As String
             Dim rResponseIndex As Integer = 0
@@ -240,17 +240,17 @@ Partial Public Class FrmRALLELIA
             ' echo "AB", the full text "AB" CR "12.5" CR "OK" has "OK" at index 8, giving
             ' Substring(3, 4) = "12.5".
             sResponse = sCMD_New & ControlChars.Cr & sResponse
-            s1 = sResponse
+            sValue = sResponse
             icmdSize = sResponse.Length
-            j0 = sCMD_to_Resp.Length
-            icmdSize = s1.IndexOf("OK")
+            iEchoLen = sCMD_to_Resp.Length
+            icmdSize = sValue.IndexOf("OK")
             If icmdSize > 2 Then
-                s1 = s1.Substring(j0 + 1, icmdSize - j0 - 2)
+                sValue = sValue.Substring(iEchoLen + 1, icmdSize - iEchoLen - 2)
 
-                If IsNumeric2(s1) Then
-                    txtControl.Text = Convert.ToSingle(s1).ToString(sResponseFormat)
+                If IsNumeric2(sValue) Then
+                    txtControl.Text = Convert.ToSingle(sValue).ToString(sResponseFormat)
                 Else
-                    txtControl.Text = s1
+                    txtControl.Text = sValue
                 End If
             End If
         Catch ex As Exception
@@ -320,7 +320,7 @@ Partial Public Class FrmRALLELIA
                 If IsNumeric2(Me.txtSP1.Text) Then
                     f1 = Convert.ToSingle(Me.txtSP1.Text)
                     txtActiveSP.Text = Me.txtSP1.Text
-                    Me.RB_SP1_is_Active.BackColor = Color_LightGreen
+                    Me.RB_SP1_is_Active.BackColor = ActiveSP_BackColor
                     Me.RB_SP1_is_Active.Refresh()
                     RB_SP1_is_Active.Checked = True
                 Else
@@ -330,7 +330,7 @@ Partial Public Class FrmRALLELIA
                 If IsNumeric2(Me.txtSP2.Text) Then
                     f1 = Convert.ToSingle(Me.txtSP2.Text)
                     txtActiveSP.Text = Me.txtSP2.Text
-                    Me.RB_SP2_is_Active.BackColor = Color_LightGreen
+                    Me.RB_SP2_is_Active.BackColor = ActiveSP_BackColor
                     Me.RB_SP2_is_Active.Refresh()
                     RB_SP2_is_Active.Checked = True
                 Else
@@ -340,7 +340,7 @@ Partial Public Class FrmRALLELIA
                 If IsNumeric2(Me.txtSP3.Text) Then
                     f1 = Convert.ToSingle(Me.txtSP3.Text)
                     txtActiveSP.Text = Me.txtSP3.Text
-                    Me.RB_SP3_is_Active.BackColor = Color_LightGreen
+                    Me.RB_SP3_is_Active.BackColor = ActiveSP_BackColor
                     Me.RB_SP3_is_Active.Refresh()
                     RB_SP3_is_Active.Checked = True
                 Else

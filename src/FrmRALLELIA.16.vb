@@ -500,7 +500,7 @@ Partial Public Class FrmRALLELIA
     Public Sub If_i32Param_is_New_Then_Save_to_Board(ByVal txtBox As System.Windows.Forms.TextBox, _
     ByVal fOld_param As Integer, ByVal W_Command As String, ByVal pbProgressBAR As System.Windows.Forms.ProgressBar)
         Dim fNew_Param As Integer
-        Dim fInverseness As Integer
+        Dim fCompare_Param As Integer
 
         ' Non-numeric text stops operation through DoStop and writes nothing.
         If IsNumeric2(txtBox.Text) Then
@@ -508,14 +508,14 @@ Partial Public Class FrmRALLELIA
             ' Normally the value is written only if it differs from fOld_param. A default-coloured
             ' box or the save-all flag sets the comparison value to new minus one, which forces
             ' the write.
-            fInverseness = fOld_param
+            fCompare_Param = fOld_param
             If txtBox.BackColor.Equals(cDefaultValueBackColor) Then
-                fInverseness = fNew_Param - 1
+                fCompare_Param = fNew_Param - 1
             End If
             If Save_all_parameters_Flag Then
-                fInverseness = fNew_Param - 1
+                fCompare_Param = fNew_Param - 1
             End If
-            If fNew_Param <> fInverseness Or Save_all_parameters_Flag2 Then
+            If fNew_Param <> fCompare_Param Or Save_all_parameters_Flag2 Then
 
                 txtBox.BackColor = System.Drawing.Color.Green
                 Dim sResult As String

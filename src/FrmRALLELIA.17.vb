@@ -500,13 +500,13 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Private Function Get_Deviation() As Single
-        Dim ixx As Int32
+        Dim iItem As Int32
         Dim i_N As Int32
 
         Dim fAve As Single 'Average value
         Dim fSUM As Single
-        Dim fSQADiF As Single
-        Dim fF As Single
+        Dim fSumSqDiff As Single
+        Dim fWgt As Single
 
         Try
             i_N = LstbxHistoryWgt.Items.Count
@@ -518,9 +518,9 @@ Partial Public Class FrmRALLELIA
 
             ' Population standard deviation, dividing by N. Example: 9, 10, 11 give sqrt(2 / 3),
             ' about 0.816.
-            For ixx = 1 To i_N
-                fF = CSng(LstbxHistoryWgt.Items(ixx - 1))
-                fSUM += fF
+            For iItem = 1 To i_N
+                fWgt = CSng(LstbxHistoryWgt.Items(iItem - 1))
+                fSUM += fWgt
             Next
 
             fAve = CSng(fSUM / i_N)
@@ -529,12 +529,12 @@ Partial Public Class FrmRALLELIA
                 Return 0.0F
             End If
 
-            fSQADiF = 0.0F
-            For ixx = 1 To i_N
-                fSQADiF += (fAve - LstbxHistoryWgt.Items(ixx - 1)) ^ 2
+            fSumSqDiff = 0.0F
+            For iItem = 1 To i_N
+                fSumSqDiff += (fAve - LstbxHistoryWgt.Items(iItem - 1)) ^ 2
             Next
 
-            Get_Deviation = CSng(Math.Sqrt(fSQADiF / i_N))
+            Get_Deviation = CSng(Math.Sqrt(fSumSqDiff / i_N))
 
         Catch ex As Exception
             ' After an exception the function returns 0.
@@ -543,26 +543,26 @@ Partial Public Class FrmRALLELIA
 
     End Function
 
-    Public Sub Do_ClearLastSummery(ByVal sYy As String)
-        Dim ii, iZZ, iZ5, nn As Int32
-        Dim S2, s5, sE, sS, sD As String
+    Public Sub Do_ClearLastSummery(ByVal sCommand As String)
+        Dim ii, iBytesRead, iCrPos, nn As Int32
+        Dim sErrMsg, sReply, sE, sS, sD As String
         Dim sRMsg As String = "Do_ClearLastSummery"
 
-        S2 = ""
+        sErrMsg = ""
 
         Try
             ' Stale input is cleared first, so the read after the delay sees only the reply to
             ' this command.
             m_CommPort.ClearInputBuffer()
-            m_CommPort.WriteCOM(sYy)
+            m_CommPort.WriteCOM(sCommand)
             Delay(50)
 
-            iZZ = m_CommPort.ReadCOM(3)
-            If iZZ > 0 Then
-                s5 = m_CommPort.InputStreamString
-                iZ5 = s5.IndexOf(vbCr)
-                If iZ5 >= 0 Then
-                    If s5.Substring(0, 1) = sYy Then
+            iBytesRead = m_CommPort.ReadCOM(3)
+            If iBytesRead > 0 Then
+                sReply = m_CommPort.InputStreamString
+                iCrPos = sReply.IndexOf(vbCr)
+                If iCrPos >= 0 Then
+                    If sReply.Substring(0, 1) = sCommand Then
                     Else
                     End If
                 Else
@@ -572,9 +572,9 @@ Partial Public Class FrmRALLELIA
 
             End If
         Catch ex As Exception
-            S2 = ex.Message
+            sErrMsg = ex.Message
             ' Failures are logged, not passed to the caller.
-            Add_to_ErrorLogFileName(sModule + " " + sRMsg + " " + S2)
+            Add_to_ErrorLogFileName(sModule + " " + sRMsg + " " + sErrMsg)
         End Try
 
 

@@ -14,7 +14,7 @@ Imports RALLELIA.GlobalArrays
 
 Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
-    Public Sub Do_Statistics_Test_Math(ByVal sRRR As String)
+    Public Sub Do_Statistics_Test_Math(ByVal sReading As String)
         Dim strFunctionName As String = "Do_Statistics_Test_Math"
         Dim strErrorMessage As String = ""
         Dim sValue As String
@@ -31,13 +31,13 @@ Partial Public Class FrmRALLELIA
         Try
             Dim splitChars(0) As Char
             splitChars(0) = CType(sTab, Char)
-            Dim arrRRR() As String = sRRR.Split(splitChars)
-            If arrRRR.Length <> 4 Then
+            Dim arrFields() As String = sReading.Split(splitChars)
+            If arrFields.Length <> 4 Then
             End If
             ' The counter advances before the value is checked and goes back for a reading that is
             ' not a number, so it counts the readings stored.
             iCounterStatmath = iCounterStatmath + 1
-            sValue = arrRRR(2)
+            sValue = arrFields(2)
             If IsNumeric2(sValue) Then
                 fAverJacob = System.Convert.ToSingle(sValue)
                 ' If the static weight text is not numeric, the comparison below uses the last
@@ -166,7 +166,7 @@ Partial Public Class FrmRALLELIA
 
         End Try
     End Sub
-    Public Sub Do_Statistics_TestF_Math(ByVal sRRR As String)
+    Public Sub Do_Statistics_TestF_Math(ByVal sReading As String)
         Dim strFunctionName As String = "Do_Statistics_TestF_Math"
         Dim strErrorMessage As String = ""
         Dim sValue As String
@@ -186,7 +186,7 @@ Partial Public Class FrmRALLELIA
         Try
             iCounterStatmathF = iCounterStatmathF + 1
 
-            sValue = sRRR
+            sValue = sReading
             If IsNumeric2(sValue) Then
                 fAverJacob = System.Convert.ToSingle(sValue)
                 ' If the static weight text is not numeric, the local fStaticWeightCalib stays 0,
@@ -268,7 +268,7 @@ Partial Public Class FrmRALLELIA
 
         End Try
     End Sub
-    Public Sub Do_Statistics_Test2_Math(ByVal sRRR As String)
+    Public Sub Do_Statistics_Test2_Math(ByVal sReading As String)
         Dim strFunctionName As String = "Do_Statistics_Test2_Math"
         Dim strErrorMessage As String = ""
         Dim sValue As String
@@ -287,7 +287,7 @@ Partial Public Class FrmRALLELIA
             ' last.
             iCounterStatmath2 = iCounterStatmath2 + 1
 
-            sValue = sRRR
+            sValue = sReading
             If IsNumeric2(sValue) Then
                 fAverJacob = System.Convert.ToSingle(sValue)
                 If IsNumeric2(txtStaticWeightCalib.Text) Then

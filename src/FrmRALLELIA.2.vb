@@ -202,7 +202,7 @@ Partial Public Class FrmRALLELIA
     ''' </summary>
     Dim LibPrmNames(222) As String
 
-    Dim Color_LightGreen As System.Drawing.Color = System.Drawing.SystemColors.Control
+    Dim ActiveSP_BackColor As System.Drawing.Color = System.Drawing.SystemColors.Control
 
     ''' <summary>
     ''' 12 entries, indexes 0 to 11. The R and W arrays hold strings despite the i prefix.

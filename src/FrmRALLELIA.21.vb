@@ -366,11 +366,11 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Private Sub RB_CatchWeigher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB_CatchWeigher.Click
-        RB_CatchWeigher___Click(sender)
+        Select_CatchWeigher_Mode(sender)
     End Sub
 
     Private Sub RB_CheckWeigher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB_CheckWeigher.Click
-        RB_CheckWeigher_____Click(sender)
+        Select_CheckWeigher_Mode(sender)
     End Sub
     Private Sub ReadFromFileCheckCatchParameters()
         Dim intFile As Integer

@@ -14,7 +14,7 @@ Partial Public Class FrmRALLELIA
                 RB_SP1_is_Active.Checked = True
                 Select_Start_Setpoint(RB_SP1_is_Active)
                 ' A setpoint equal to the maximum load, within fZERO, marks catch weigher mode.
-                ' RB_CatchWeigher___Click writes fMaximumLoad into all three setpoints for the
+                ' Select_CatchWeigher_Mode writes fMaximumLoad into all three setpoints for the
                 ' same reason.
                 If System.Math.Abs(fSetpoint1 - fMaximumLoad) < fZERO Then
                     Catch_flag = True
@@ -94,15 +94,15 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Public Sub Show_MsgBox_Param_wereNotSavedToBoard()
-        Dim Prev_tab_index2 As Integer
-        Prev_tab_index2 = TbC_CHW_Parameters.SelectedIndex
+        Dim iChosenTabIndex As Integer
+        iChosenTabIndex = TbC_CHW_Parameters.SelectedIndex
         ' Goes back to the tab the edits were made on while the question is shown. OK saves and
         ' returns to the tab the user chose; Cancel stays on the edited tab. Cancel is the default
         ' button, so Enter does not save.
         TbC_CHW_Parameters.SelectedIndex = Prev_tab_index
         If MessageBox.Show("Some parameters have changed. Do you want to save them?", "Attention!!!", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = DialogResult.OK Then
             Call Save_to_Board()
-            TbC_CHW_Parameters.SelectedIndex = Prev_tab_index2
+            TbC_CHW_Parameters.SelectedIndex = iChosenTabIndex
         Else
             TbC_CHW_Parameters.SelectedIndex = Prev_tab_index
         End If
@@ -112,9 +112,9 @@ Partial Public Class FrmRALLELIA
         UnDo_All_Changes()
     End Sub
 
-    Private Sub RB_CatchWeigher___Click(ByVal eventSender As System.Object)
+    Private Sub Select_CatchWeigher_Mode(ByVal eventSender As System.Object)
         ' The check weigher parameters are saved to file before the fields get catch weigher
-        ' values. RB_CheckWeigher_____Click reads them back, so this order must be kept.
+        ' values. Select_CheckWeigher_Mode reads them back, so this order must be kept.
         SaveToFileCheckCatchParameters()
         Select_OperationMode(eventSender)
         Show_Hide_CXW_mode(False)
@@ -129,7 +129,7 @@ Partial Public Class FrmRALLELIA
         sApplicationName = "ELRELIO-WIM-CHECK-WEIGHER"
     End Sub
 
-    Private Sub RB_CheckWeigher_____Click(ByVal eventSender As System.Object)
+    Private Sub Select_CheckWeigher_Mode(ByVal eventSender As System.Object)
         ReadFromFileCheckCatchParameters()
         Select_OperationMode(eventSender)
         Show_Hide_CXW_mode(True)
@@ -146,7 +146,7 @@ Partial Public Class FrmRALLELIA
         Dim Flag_not_enough_data_red As Boolean
         Dim i As Integer
         Dim TimeOutCounter As Integer
-        Dim Resp As Integer
+        Dim iLastLine As Integer
         Dim Indx As Integer
         Dim sRead4Graph As String
 
@@ -204,17 +204,17 @@ Partial Public Class FrmRALLELIA
                             Next
                             ' The joined text is split at line feeds. The loops start at 1, so
                             ' element 0 (the text before the first line feed) is never trimmed,
-                            ' and Resp is the last index handed to SaveArrayToFile2.
+                            ' and iLastLine is the last index handed to SaveArrayToFile2.
                             Glob_sR4Graph = sRead4Graph.Trim(" "c).Split(Chr(10))
-                            Resp = Glob_sR4Graph.Length - 1
+                            iLastLine = Glob_sR4Graph.Length - 1
                             ' An oversized buffer is only logged; processing goes on with all
                             ' lines.
-                            If Resp > 1000 Then
+                            If iLastLine > 1000 Then
                                 sError = "Glob_sR4GraphSize > 1000"
                                 Add_to_ErrorLogFileName(sModule & " " & sFuncName & " " & sError)
                             End If
 
-                            For i = 1 To Resp
+                            For i = 1 To iLastLine
                                 If Glob_sR4Graph(i) <> "" Then
                                     Glob_sR4Graph(i) = Glob_sR4Graph(i).Trim()
                                 Else
@@ -224,7 +224,7 @@ Partial Public Class FrmRALLELIA
                             Next i
 
 
-                            SaveArrayToFile2(Resp)
+                            SaveArrayToFile2(iLastLine)
 
                             Exit Sub
 
@@ -240,7 +240,7 @@ Partial Public Class FrmRALLELIA
 
     End Sub
 
-    Private Sub PrintCaption_4_Graph_file(ByVal iFnum2 As Integer, ByVal ss As String, ByVal ss2 As String, ByVal ResFac_ As String, ByVal Unit_ As String, ByVal iXXX1 As Integer, ByVal ixxx2 As Integer, ByVal iEnd As Integer)
+    Private Sub PrintCaption_4_Graph_file(ByVal iFnum2 As Integer, ByVal ss As String, ByVal sActualWgtParams As String, ByVal ResFac_ As String, ByVal Unit_ As String, ByVal iEventStart As Integer, ByVal iEventEnd As Integer, ByVal iEnd As Integer)
         Dim s_orgWgtIN As String = "s_orgWgtIN"
         Dim s_orgWgtOUT As String = "s_orgWgtOUT"
         Dim s_orgDiffer As String = "s_orgDiffer"
@@ -264,8 +264,8 @@ Partial Public Class FrmRALLELIA
         ' Colons are removed so the event label adds no extra ':' to the events line.
         sEvent = Replace(sEvent, ":", "")
 
-        PrintLine(iFnum2, "Timer2Interval, " & "Events:" & "<<Start of " & sEvent & "=" & iXXX1 & "<<End of " & sEvent & "=" & ixxx2 & "<<Sensor OUT  >>>  ON=" & iEnd & "<<")
-        PrintLine(iFnum2, "Actual Weight parameters: " & ss2)
+        PrintLine(iFnum2, "Timer2Interval, " & "Events:" & "<<Start of " & sEvent & "=" & iEventStart & "<<End of " & sEvent & "=" & iEventEnd & "<<Sensor OUT  >>>  ON=" & iEnd & "<<")
+        PrintLine(iFnum2, "Actual Weight parameters: " & sActualWgtParams)
         PrintLine(iFnum2, s_orgWgtIN)
         PrintLine(iFnum2, s_orgWgtOUT)
         PrintLine(iFnum2, s_orgDiffer)
@@ -284,12 +284,12 @@ Partial Public Class FrmRALLELIA
 
     Public Sub PrintFoot_4_Graph_file(ByVal iFnum2 As Integer)
 
-        Dim Resp As Integer
+        Dim iBufferSize As Integer
         Dim m_temp3 As Single
         Dim Schar As Short
-        Dim Main_Product_parameters As String
+        Dim sUnitPadded As String
         Dim TimeUnit As String
-        Dim ResFac_s As String
+        Dim sCardVersion As String
         Dim CurBfSz(0) As Integer
         Dim m_fTotalSensorOnScaleTime As Single
 
@@ -298,10 +298,10 @@ Partial Public Class FrmRALLELIA
         PrintLine(iFnum2, "ELRELIO-WIM  ")
         ' These text boxes are converted implicitly and throw on non-numeric text. A buffer size
         ' of 0 gives an infinite or NaN Single, not an exception.
-        Resp = txtBufferSize.Text
+        iBufferSize = txtBufferSize.Text
         m_fTotalSensorOnScaleTime = txtOnScaleTime.Text
         TimeUnit = "0.08"
-        m_temp3 = m_fTotalSensorOnScaleTime / Resp
+        m_temp3 = m_fTotalSensorOnScaleTime / iBufferSize
 
         TimeUnit = m_temp3.ToString("0.0000")
         TimeUnit = "1.0"
@@ -309,15 +309,15 @@ Partial Public Class FrmRALLELIA
 
         PrintLine(iFnum2, "Effective Rate: " & TimeUnit & " (ms)")
         ' Throws if the card version text is shorter than 14 characters.
-        ResFac_s = sCard_version.Substring(0, 14)
+        sCardVersion = sCard_version.Substring(0, 14)
         ' Pads the unit to 7 characters, so "kg" becomes "kg     ". A unit longer than 7
         ' characters gives a negative count and throws.
-        Main_Product_parameters = Cbx_Unit.Text & New String(" "c, 7 - Cbx_Unit.Text.Length)
+        sUnitPadded = Cbx_Unit.Text & New String(" "c, 7 - Cbx_Unit.Text.Length)
 
         PrintLine(iFnum2, "Scanned: ")
-        PrintLine(iFnum2, "Versions: Monitor-V3.03, Card-Version /Card: " & ResFac_s)
+        PrintLine(iFnum2, "Versions: Monitor-V3.03, Card-Version /Card: " & sCardVersion)
         PrintLine(iFnum2, "Port: " & LbLShortPortName.Text)
-        PrintLine(iFnum2, "  36   49 0.0002 " & Main_Product_parameters & "0.234   4.321")
+        PrintLine(iFnum2, "  36   49 0.0002 " & sUnitPadded & "0.234   4.321")
         PrintLine(iFnum2, "Average Minimum Maximum Delta1 Delta2 Cnt1 Cnt2")
         PrintLine(iFnum2, " 1107  801  1398 -306  291  1  1")
 

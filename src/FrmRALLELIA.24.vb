@@ -7,7 +7,7 @@ Partial Public Class FrmRALLELIA
         Dim ErrMsg As String
         Dim LIB_file As Integer
         Dim sLine As String
-        Dim iTemp As Integer
+        Dim iSetPointIndex As Integer
         Dim response As DialogResult
 
         LIB_file = 0
@@ -61,14 +61,14 @@ Partial Public Class FrmRALLELIA
                     End If
 
                     Me.txtSetPoint_index.Text = sLine
-                    iTemp = CInt(sLine)
+                    iSetPointIndex = CInt(sLine)
                     ' This guards the index again before it drives the setpoint selection.
                     ' Anything outside 1 to 3 falls back to setpoint 1.
-                    If iTemp < 1 Or iTemp > 3 Then
-                        iTemp = 1
-                        Me.txtSetPoint_index.Text = CStr(iTemp)
+                    If iSetPointIndex < 1 Or iSetPointIndex > 3 Then
+                        iSetPointIndex = 1
+                        Me.txtSetPoint_index.Text = CStr(iSetPointIndex)
                     End If
-                    Select_Start_Setpoint_2(iTemp)
+                    Select_Start_Setpoint_2(iSetPointIndex)
                     sLine = Read_Line_from_File_With_Limits(LIB_file, RB_SP1_is_Active.Text, Me.txtSP1, gsCurResolutionFormat, fSetpoint1_min, fSetpoint1_Max)
 
                     If (sLine = csInvLibFile) Then
@@ -367,7 +367,7 @@ Partial Public Class FrmRALLELIA
 
     End Function
     Function Read_Line_from_File(ByVal iFL As Integer, ByVal Param_Name As String, ByRef CTRL As Control, ByVal sFormat As String) As String
-        Dim LI, lp, LR As Integer
+        Dim iTagLen, iTagPos, iLineLen As Integer
         Dim ValStr As String
         Dim sTmp As String
         Dim sLine As String
@@ -379,17 +379,17 @@ Partial Public Class FrmRALLELIA
             ' At end of file LineInput throws, and that is caught below as an invalid line, so a
             ' truncated file fails at its first missing entry.
             sLine = LineInput(iFL)
-            LR = Len(sLine)
+            iLineLen = Len(sLine)
             ' The tag must be followed by a colon and a space. A line shorter than that cannot
             ' hold the value and is invalid.
-            LI = Len(Param_Name & ": ")
-            If (LR >= LI) Then
+            iTagLen = Len(Param_Name & ": ")
+            If (iLineLen >= iTagLen) Then
                 ' The tag may appear anywhere in the line. Everything after "Name: " is taken as
                 ' the value.
-                lp = sLine.IndexOf(Param_Name & ": ")
-                If (lp >= 0) Then
+                iTagPos = sLine.IndexOf(Param_Name & ": ")
+                If (iTagPos >= 0) Then
 
-                    ValStr = sLine.Substring(lp + LI)
+                    ValStr = sLine.Substring(iTagPos + iTagLen)
                     If Not (CTRL Is Nothing) Then
                         ' The control turns orange for 100 ms so the operator can see which field
                         ' is loading.
@@ -426,7 +426,7 @@ Partial Public Class FrmRALLELIA
                 End If ' End If sLine.IndexOf
             Else
                 ValStr = csInvLibFile
-            End If ' End If LR >= LI:
+            End If ' End If iLineLen >= iTagLen:
 
         Catch exc As Exception
             ValStr = csInvLibFile

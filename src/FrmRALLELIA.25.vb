@@ -291,28 +291,28 @@ Partial Public Class FrmRALLELIA
 	''' </summary>
 	Public Function Are_Board_Param_The_Same_Lib_Param() As Integer
 		Dim iRetVal As Integer
-		Dim sF As Single
+		Dim fLibSetpoint As Single
 		iRetVal = 0
 
 		' Converting the library value to a Single, then through gsCurResolutionFormat and back,
 		' rounds it to the current resolution before comparing. With a format of "0.0", 12.34
 		' becomes 12.3. If the library value is text, an empty or non-numeric one throws
 		' InvalidCastException here.
-		sF = Lbr_txtSP1
-		sF = sF.ToString(gsCurResolutionFormat)
-		If Not Is_BoardParam_As_LibParam(txtSP1, sF, Brd_txtSP1) Then
+		fLibSetpoint = Lbr_txtSP1
+		fLibSetpoint = fLibSetpoint.ToString(gsCurResolutionFormat)
+		If Not Is_BoardParam_As_LibParam(txtSP1, fLibSetpoint, Brd_txtSP1) Then
 			iRetVal = iRetVal + 1
 		End If
 
-		sF = Lbr_txtSP2
-		sF = sF.ToString(gsCurResolutionFormat)
-		If Not Is_BoardParam_As_LibParam(txtSP2, sF, Brd_txtSP2) Then
+		fLibSetpoint = Lbr_txtSP2
+		fLibSetpoint = fLibSetpoint.ToString(gsCurResolutionFormat)
+		If Not Is_BoardParam_As_LibParam(txtSP2, fLibSetpoint, Brd_txtSP2) Then
 			iRetVal = iRetVal + 1
 		End If
 
-		sF = Lbr_txtSP3
-		sF = sF.ToString(gsCurResolutionFormat)
-		If Not Is_BoardParam_As_LibParam(txtSP3, sF, Brd_txtSP3) Then
+		fLibSetpoint = Lbr_txtSP3
+		fLibSetpoint = fLibSetpoint.ToString(gsCurResolutionFormat)
+		If Not Is_BoardParam_As_LibParam(txtSP3, fLibSetpoint, Brd_txtSP3) Then
 			iRetVal = iRetVal + 1
 		End If
 

@@ -17,16 +17,16 @@ Partial Public Class FrmRALLELIA
     ''' the board holds now.
     ''' </summary>
     Public Sub Library_Board_test()
-        Dim NumberOfFilesFound As Integer
+        Dim LibReadResult As Integer
         Dim LibraryParamDif As Integer
         Dim MessageToShow As String = ""
         Dim Lib_file_Full_Name As String = sCHW_Library_Dir_Path & "\" & txtMaterial_Name.Text & ".txt"
 
         SaveDataFromBoard_To_Variables()
-        NumberOfFilesFound = Read_CHW_Param_From_Library(Lib_file_Full_Name)
+        LibReadResult = Read_CHW_Param_From_Library(Lib_file_Full_Name)
 
-        Dim No_Action As DialogResult
-        If NumberOfFilesFound = ciLibFileExists_And_Valid Then  'Library file for weigher exist and is valid
+        Dim UserAnswer As DialogResult
+        If LibReadResult = ciLibFileExists_And_Valid Then  'Library file for weigher exist and is valid
             LibraryParamDif = Are_Board_Param_The_Same_Lib_Param()
             If LibraryParamDif = 0 Then
                 Do_Operate_process_with_Outputs()
@@ -57,8 +57,8 @@ Partial Public Class FrmRALLELIA
 
                 ' Cancel is the default button, so pressing Enter changes neither the board nor
                 ' the file.
-                No_Action = MessageBox.Show(MessageToShow, "Attention!!!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button3)
-                Select Case No_Action
+                UserAnswer = MessageBox.Show(MessageToShow, "Attention!!!", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button3)
+                Select Case UserAnswer
                     Case DialogResult.Yes 'update Library File accord to board
                         ' The form now shows the library's values; they are reloaded from the
                         ' board before the file is written.
@@ -96,7 +96,7 @@ Partial Public Class FrmRALLELIA
             End If
         Else 'Library_file_is_not_valid
             ' Any result other than 2, 3 or 4 here takes no action and does not start the process.
-            Select Case NumberOfFilesFound
+            Select Case LibReadResult
                 Case ciLibFileDoesNotExists 'there is no Library file with current Product name
                     Save_CHW_Param_To_Library(Lib_file_Full_Name, 2)
                     Do_Operate_process_with_Outputs()
@@ -315,7 +315,7 @@ Partial Public Class FrmRALLELIA
     Private Sub Save_Material_Name()
         Dim response As String
         Dim rcommand_int_part As String = "464"
-        Dim sWcommand_int_part As String
+        Dim sWriteCommand As String
         Dim i As Integer
 
         Get_Int32_Array_From_Clib_Name(txtMaterial_Name.Text)
@@ -325,16 +325,16 @@ Partial Public Class FrmRALLELIA
             txtMaterial_Name.BackColor = Green
             i = 0
             While iMaterial_Name(i) <> 0
-                sWcommand_int_part = (iMaterial_NameW(i) + iMaterial_Name(i).ToString("0") & Chr(13))
-                Write_ELRELIO_WIM_6(sWcommand_int_part, rcommand_int_part + i, LBLWork, "0", response)
+                sWriteCommand = (iMaterial_NameW(i) + iMaterial_Name(i).ToString("0") & Chr(13))
+                Write_ELRELIO_WIM_6(sWriteCommand, rcommand_int_part + i, LBLWork, "0", response)
                 i = i + 1
             End While
 
             txtMaterial_Name.BackColor = Yellow
             ' The terminating zero word is written as well, so the board's name ends here even
             ' when an older, longer name was stored.
-            sWcommand_int_part = (iMaterial_NameW(i) + iMaterial_Name(i).ToString("0") & Chr(13))
-            Write_ELRELIO_WIM_6(sWcommand_int_part, rcommand_int_part + i, LBLWork, "0", response)
+            sWriteCommand = (iMaterial_NameW(i) + iMaterial_Name(i).ToString("0") & Chr(13))
+            Write_ELRELIO_WIM_6(sWriteCommand, rcommand_int_part + i, LBLWork, "0", response)
 
             txtMaterial_Name.BackColor = White
             LbLProductNameOperate.Text = txtMaterial_Name.Text
@@ -732,7 +732,7 @@ Partial Public Class FrmRALLELIA
     Private Sub txtMaterial_Name_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMaterial_Name.TextChanged
 
         Dim Material_Len As Integer = 10
-        Dim Material_Backup As String
+        Dim sTrimmedName As String
 
         If AddressChanged_Flag = True Then Exit Sub
         If Activated_form_Flag = False Then Exit Sub
@@ -765,12 +765,12 @@ Partial Public Class FrmRALLELIA
             Exit Sub
         End If
 
-        Material_Backup = Trim(sender.text)
-        If Material_Backup <> Trim(sCur_Material_Name_old) Then
+        sTrimmedName = Trim(sender.text)
+        If sTrimmedName <> Trim(sCur_Material_Name_old) Then
             sender.backcolor = System.Drawing.Color.LightGray
             sender.Forecolor = System.Drawing.Color.Black
-            LbLProductNameGenTab.Text = Material_Backup
-            LbLProductNameOperate.Text = Material_Backup
+            LbLProductNameGenTab.Text = sTrimmedName
+            LbLProductNameOperate.Text = sTrimmedName
             ' Marks the name for re-reading from the board.
             bReadAfterSave_Flag(464) = 1 ' Material_num
         Else
@@ -815,7 +815,7 @@ Partial Public Class FrmRALLELIA
     ''' also services the flags that the buttons and Ctrl keys raise for this loop.
     ''' </summary>
     Public Sub Do_Operate_process_with_Outputs()
-        Dim iResult, ik, iBar, iPass As Integer : Dim sBuf, sR, sHist As String : Dim arrR() As String
+        Dim iResult, iCrPos, iBar, iPass As Integer : Dim sBuf, sR, sHist As String : Dim arrR() As String
         Dim sModuleFunction As String = "Do_Operate_process_with_Outputs"
         If Not (ChW_sisma_Exist_Flag And RunOperate_Flag) Then Exit Sub
         Try
@@ -837,9 +837,9 @@ Partial Public Class FrmRALLELIA
             End Try
             ' A chunk may end inside a line or hold several lines. Every complete line is handled
             ' here, and the rest waits in sBuf for the next chunk.
-            ik = sBuf.IndexOf(vbCr)
-            While ik >= 0
-                sR = sBuf.Substring(0, ik).Replace(vbLf, " ").Trim : sBuf = sBuf.Substring(ik + 1) : ik = sBuf.IndexOf(vbCr)
+            iCrPos = sBuf.IndexOf(vbCr)
+            While iCrPos >= 0
+                sR = sBuf.Substring(0, iCrPos).Replace(vbLf, " ").Trim : sBuf = sBuf.Substring(iCrPos + 1) : iCrPos = sBuf.IndexOf(vbCr)
                 While sR.IndexOf("  ") >= 0 : sR = sR.Replace("  ", " ") : End While
                 arrR = sR.Split(" "c)
                 If arrR.Length < 3 Then Continue While

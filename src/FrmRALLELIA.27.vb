@@ -37,10 +37,10 @@ Partial Public Class FrmRALLELIA
                                                     ByVal sFormat As String, _
                                                     ByVal fMinValue As Single, _
                                                     ByVal fMaxValue As Single) As String
-        Dim ss As String
-        Dim i As Integer
-        Dim i1 As Integer
-        Dim i2 As Integer
+        Dim sLine As String
+        Dim iTagPos As Integer
+        Dim iLineLen As Integer
+        Dim iTagLen As Integer
 
         Dim fFloatValue As Single
         Dim s As String
@@ -49,16 +49,16 @@ Partial Public Class FrmRALLELIA
 
         s = csInvLibFile
         Try
-            ss = LineInput(iFL)
-            i1 = Len(ss)
+            sLine = LineInput(iFL)
+            iLineLen = Len(sLine)
             ' A line shorter than "Param_Name: " cannot hold the tag.
-            i2 = Len(Param_Name & ": ")
-            If i1 >= i2 Then
-                i = ss.IndexOf(Param_Name & ": ")
-                If i >= 0 Then
+            iTagLen = Len(Param_Name & ": ")
+            If iLineLen >= iTagLen Then
+                iTagPos = sLine.IndexOf(Param_Name & ": ")
+                If iTagPos >= 0 Then
                     ' The tag may appear anywhere in the line, and the value is everything after
                     ' it to the end of the line.
-                    s = ss.Substring(i + i2)
+                    s = sLine.Substring(iTagPos + iTagLen)
 
                     ' Without a control, the text after the tag is returned with no format or
                     ' range check.
@@ -178,9 +178,9 @@ Partial Public Class FrmRALLELIA
         If Activated_form_Flag = False Then Exit Sub
 
         Dim lResult As Boolean = False
-        Dim s_name As String
+        Dim sValueText As String
 
-        s_name = sender.text
+        sValueText = sender.text
 
         Dim sFormatText As String = ""
         Dim sErrText As String = ""
@@ -192,17 +192,17 @@ Partial Public Class FrmRALLELIA
             Dim iL1, iL2 As Integer
             Dim n1, n2 As Single
             iL1 = sFormat.Length
-            iL2 = s_name.Length
+            iL2 = sValueText.Length
 
             Dim iIndex_Format As Integer = sFormat.LastIndexOf(".")
-            Dim iIndex_Name As Integer = s_name.LastIndexOf(".")
+            Dim iIndex_Name As Integer = sValueText.LastIndexOf(".")
 
             If iIndex_Format > 0 Then
                 ' This shows the format with digits masked, e.g. "0.00" appears as "x . xx".
                 sFormatText = " defined in the format '" & sFormat.Replace("0", "x").Replace(".", " . ") & "'"
 
                 'check the number
-                n1 = CSng(s_name)
+                n1 = CSng(sValueText)
                 ' With format "0.0", a typed 2.34 comes back as 2.3, so it is rejected.
                 n2 = CSng(n1.ToString(sFormat))
                 If Abs(n2 - n1) > 0 Then
@@ -249,7 +249,7 @@ Partial Public Class FrmRALLELIA
         If Activated_form_Flag = False Then Exit Sub
 
         Dim lResult As Boolean = False
-        Dim s_name As String
+        Dim sValueText As String
         Dim sErrText As String = ""
 
         Dim sResolution As String
@@ -258,7 +258,7 @@ Partial Public Class FrmRALLELIA
 
         sResolution = ResolutionCalib(giResolIndex)
 
-        s_name = sender.text
+        sValueText = sender.text
         If lblErrMessage.Text = "" Then
             Dim f1 As Single
 
@@ -278,10 +278,10 @@ Partial Public Class FrmRALLELIA
                 Dim iL1, iL2 As Integer
 
                 iL1 = sResolution.Length
-                iL2 = s_name.Length
+                iL2 = sValueText.Length
 
                 Dim iIndex_Format As Integer = sResolution.IndexOf(".")
-                Dim iIndex_Name As Integer = s_name.IndexOf(".")
+                Dim iIndex_Name As Integer = sValueText.IndexOf(".")
 
                 If iIndex_Format > 0 Then
                     If iIndex_Name > 0 Then

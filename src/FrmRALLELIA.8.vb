@@ -19,8 +19,8 @@ Partial Public Class FrmRALLELIA
         Dim sUseSerialPortOnly As String = "..\UseSerialPortOnly.txt"
         ContinueMode = True
         Me.Visible = False
-        zast.Show()
-        zast.Refresh()
+        SplashForm.Show()
+        SplashForm.Refresh()
         ' Version strings such as the board reply are parsed with Convert.ToSingle and implicit
         ' conversions, which follow the system decimal symbol, so any symbol other than '.' is
         ' refused here.
@@ -127,13 +127,13 @@ Partial Public Class FrmRALLELIA
                 F_SEL_PRT.Save_LastPort_Config(m_ELRELIOPort)
             Else
                 If Not F_SEL_RS485Address Is Nothing Then F_SEL_RS485Address.Hide()
-                zast.ProgressBar1.Value = 10
+                SplashForm.ProgressBar1.Value = 10
 
                 If Is_ELRELIO_Port(PortNumber) Then
                     MasterForm_Flag = True
                     m_ELRELIOPort = PortNumber
                     F_SEL_PRT.Save_LastPort_Config(m_ELRELIOPort)
-                    zast.ProgressBar1.Value = 20
+                    SplashForm.ProgressBar1.Value = 20
                     Exit Do
                 Else
                     MessageBox.Show("This port is not connected to ELRELIO-WIM." + Chr(13) + _
@@ -190,7 +190,7 @@ exit_from_if_1:
         End If
 
 
-        zast.ProgressBar1.Value = 20
+        SplashForm.ProgressBar1.Value = 20
         Init_ReadAfterSave_Flag(1)
 
         ' The first 14 characters pick the parameter group for each board generation. V1 and V5
@@ -212,7 +212,7 @@ exit_from_if_1:
         End Select
 
 
-        zast.ProgressBar1.Value = 30
+        SplashForm.ProgressBar1.Value = 30
 
         GlobalConsts.Init_Resolution()
         Read_CHW_MaxLoad()
@@ -246,7 +246,7 @@ exit_from_if_2:
 
         Me.Top = 0 : Me.Left = 0
         Me.Visible = True
-        zast.Hide()
+        SplashForm.Hide()
         F_SEL_PRT.Close()
 
         Me.Focus()
@@ -449,12 +449,12 @@ Restart:
                 Dim iA As Short
                 Dim i, j As Integer
                 Dim c As Integer
-                Dim iValid As Integer
-                Dim inByte As Integer
+                Dim iBytesRead As Integer
+                Dim iFastModeRetries As Integer
                 Dim ReturnedString As String
-                Dim cIDString As String
+                Dim sFirstChar As String
                 Dim Charge_Flag As Boolean
-                Dim InStr1, sOrgTitle As String
+                Dim sDetectedSuffix, sOrgTitle As String
                 Dim iDotPos As Short
 
                 Do
@@ -502,7 +502,7 @@ Restart:
                     Else
                         F_SEL_RS485Address.Hide()
                     End If
-                    inByte = 0
+                    iFastModeRetries = 0
 Read_data:
                     ' Sends "V" and reads 20 bytes. An exactly 20-byte reply that
                     ' Exit_from_Fast_mode accepts is retried, up to 3 more times, before the reply
@@ -512,11 +512,11 @@ Read_data:
                         Thread.Sleep(10)
                         System.Windows.Forms.Application.DoEvents()
                         TimeoutCounter = TimeoutCounter + 1
-                        iValid = m_CommPort.ReadCOM(20)
-                        If iValid = 20 Then
+                        iBytesRead = m_CommPort.ReadCOM(20)
+                        If iBytesRead = 20 Then
                             If Exit_from_Fast_mode() Then
-                                inByte = inByte + 1
-                                If inByte <= 3 Then
+                                iFastModeRetries = iFastModeRetries + 1
+                                If iFastModeRetries <= 3 Then
                                     Continue Do
                                 End If
                             End If
@@ -530,13 +530,13 @@ Read_data:
                     ' The version digits start at iDotPos + 1, so index 13 for the
                     ' "ELRELIO-WIM/Vn.nn" layout.
                     iDotPos = 12
-                    cIDString = sCard_version.Substring(0, 1)
-                    Select Case cIDString
+                    sFirstChar = sCard_version.Substring(0, 1)
+                    Select Case sFirstChar
 
                         Case "V"
 
                         Case Else
-                            iInValidCode = Test_1st_Char(cIDString)
+                            iInValidCode = Test_1st_Char(sFirstChar)
 
                             Select Case iInValidCode
 
@@ -575,7 +575,7 @@ Read_data:
                     iA = ReturnedString.IndexOf("(detected:")
                     If ReturnedString.Length > iA Then
                         If iA > 0 Then
-                            InStr1 = " " + ReturnedString.Substring(iA)
+                            sDetectedSuffix = " " + ReturnedString.Substring(iA)
                             Me.Text = ReturnedString.Substring(0, iA) + "V3.03, Card-Version " + sCard_version
                         Else
                             Me.Text = ReturnedString + " V3.03, Card-Version " + sCard_version
@@ -583,7 +583,7 @@ Read_data:
                     Else
                         Me.Text = ReturnedString + " V3.03, Card-Version " + sCard_version
                     End If
-                    Me.Text = Me.Text + InStr1
+                    Me.Text = Me.Text + sDetectedSuffix
                     Caption_defined_Flag = True
                 End If
 

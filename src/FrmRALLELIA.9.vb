@@ -304,10 +304,10 @@ Partial Public Class FrmRALLELIA
     Public Function Get_Response_From_ELRELIO_OLD(ByVal CommandString As String, _
                              ByVal ResponseLength As Integer, _
                              ByRef ResponseString As String) As Boolean
-        Dim sbug As String
+        Dim sErrMsg As String
         Dim s_ModuleName_Sub_Name As String
         s_ModuleName_Sub_Name = "Get_Response_From_ELRELIO"
-        sbug = ""
+        sErrMsg = ""
 
         Try
 
@@ -347,8 +347,8 @@ Partial Public Class FrmRALLELIA
 
                         End If
 
-                        sbug = ex.Message
-                        Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sbug)
+                        sErrMsg = ex.Message
+                        Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sErrMsg)
 
 
                         Exit Do
@@ -359,8 +359,8 @@ Partial Public Class FrmRALLELIA
                 Try
                     ResponseString = m_CommPort.InputStreamString
                 Catch ex As Exception
-                    sbug = ex.Message
-                    Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sbug)
+                    sErrMsg = ex.Message
+                    Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sErrMsg)
 
                 End Try
 
@@ -369,8 +369,8 @@ Partial Public Class FrmRALLELIA
 
             Catch ex As Exception
 
-                sbug = ex.Message
-                Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sbug)
+                sErrMsg = ex.Message
+                Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sErrMsg)
                 m_CommPort.Close()
                 Return False
             End Try
@@ -378,8 +378,8 @@ Partial Public Class FrmRALLELIA
             ResponseString = ""
             m_CommPort.Close()
 
-            sbug = ex.Message
-            Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sbug)
+            sErrMsg = ex.Message
+            Add_to_ErrorLogFileName(sModule & " " & s_ModuleName_Sub_Name & " " & sErrMsg)
 
             Return False
         End Try

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' The splash window (zast) shown while the program looks for the board and reads its
+''' The splash window (SplashForm) shown while the program looks for the board and reads its
 ''' parameters. The start-up code moves ProgressBar1 on a 0..100 scale and hides the window when
 ''' the main form comes up.
 ''' </summary>
@@ -68,7 +68,7 @@ Public Class FrmSplash
     End Sub
 
     Private Sub FrmSplash_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' zast is used until the main form is up (Hide, ProgressBar1), so a user's Alt+F4 only
+        ' SplashForm is used until the main form is up (Hide, ProgressBar1), so a user's Alt+F4 only
         ' hides it instead of disposing it.
         If e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True

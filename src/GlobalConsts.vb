@@ -32,7 +32,7 @@ Namespace Global.CommunicationGlobals
         Public ColUnchecked As Color = SystemColors.Control
 
         '--- Screens and flags ----------------------------------------------------------------
-        Public zast As New RALLELIA.FrmSplash
+        Public SplashForm As New RALLELIA.FrmSplash
         Public F_SEL_PRT As New RALLELIA.FrmSelectPort
         Public F_SEL_RS485Address As RALLELIA.FrmSelectRS485Address
         Public frmKeyBoard As RALLELIA.frmKeyBoardC

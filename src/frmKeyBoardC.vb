@@ -694,12 +694,12 @@ Public Class frmKeyBoardC
 
     End Sub
 
-    Public Function LeftVB6(ByVal Str As String, ByVal Int As Integer) As String
-        Return Microsoft.VisualBasic.Left(Str, Int)
+    Public Function LeftVB6(ByVal sText As String, ByVal iLength As Integer) As String
+        Return Microsoft.VisualBasic.Left(sText, iLength)
     End Function
 
-    Public Function RightVB6(ByVal Str As String, ByVal Int As Integer) As String
-        Return Microsoft.VisualBasic.Right(Str, Int)
+    Public Function RightVB6(ByVal sText As String, ByVal iLength As Integer) As String
+        Return Microsoft.VisualBasic.Right(sText, iLength)
     End Function
 
     Private Sub frmKeyBoardC_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -747,14 +747,14 @@ Public Class frmKeyBoardC
         End If
 
         Dim tmpS As String = sender.Text
-        Dim tmpDouble As Single
+        Dim fTyped As Single
 
         If IsNumeric2(tmpS) Then
-            tmpDouble = Convert.ToSingle(tmpS)
+            fTyped = Convert.ToSingle(tmpS)
 
             ' Numeric text is compared as Single, so "5.0" against a start value of 5 counts as
             ' unchanged. Values that differ only beyond Single precision also keep Enter disabled.
-            If tmpDouble <> fSenderStart Then
+            If fTyped <> fSenderStart Then
                 cmdNumber(ciKeyEnter).Enabled = True
             Else
                 cmdNumber(ciKeyEnter).Enabled = False

@@ -16,11 +16,11 @@ Module Hisgraph
 
     Function Main(args As String()) As Integer
         If args.Length = 1 AndAlso args(0) = "--register" Then
-            Dim me_ = Assembly.GetExecutingAssembly().Location
+            Dim sExePath = Assembly.GetExecutingAssembly().Location
             Using key = Registry.LocalMachine.CreateSubKey(KeyPath)
-                key.SetValue("", me_)
+                key.SetValue("", sExePath)
             End Using
-            Console.WriteLine("HKLM\" & KeyPath & " = " & me_)
+            Console.WriteLine("HKLM\" & KeyPath & " = " & sExePath)
             Return 0
         End If
         Dim sFile = String.Join(" ", args).Trim().TrimStart("$"c)
