@@ -7,10 +7,6 @@ Imports System.runtime.interopservices
 Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
   ''' <summary>
   ''' Any open failure returns False rather than throwing. In virtual mode nothing is opened and the
   ''' result is False.

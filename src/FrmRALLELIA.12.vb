@@ -5,35 +5,6 @@ Imports System.Threading
 Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
 
-#Region "Private data"
-
-
-#Region "   Reading and writing Param 40 data"
-
-
-#End Region
-
-#Region "   Reading and SAVING data to RS 485 address"
-
-
-#End Region
-
-#Region "   Reading param 40 to define which inputs and outputs to show"
-
-
-#End Region
-
-
-#End Region
-
-    ' Msgbox While Reading and SAVING data to Board
-    ' Message to user
-
-
-
-
-
-
     Private Sub GetFinalStrain(ByVal sngStrain As Single, ByVal StartDecimal As Byte, ByVal FinalDecimal As Byte, ByVal strFinalResolution As String, ByVal lastDigits As String, ByVal NewFormat As String, ByRef strFinalStrain As String)
 
         ' strFinalResolution is in codes from 1 to 20,001

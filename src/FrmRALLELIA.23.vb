@@ -1,23 +1,6 @@
 Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
 
-#Region " Variables declaration"
-    ' for library support
-
-    ' Define some strings for work with library
-
-    ' text in langauge file
-
-    ' Extended Filtering
-
-#End Region
-
-
-#Region " Windows Form Designer generated code "
-
-
-#End Region
-
 #Region " Read A2D"
     ' -------------------------------------------------------------
     ' Function name:        Read_A2D 

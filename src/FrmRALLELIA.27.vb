@@ -334,9 +334,6 @@ Partial Public Class FrmRALLELIA
 
 #End Region
 
-#Region " Tool Tip for Display of Control "
-
-#End Region
 #Region " open and read ELRELIO WIM"
 
      

@@ -3,7 +3,7 @@ Partial Public Class FrmRALLELIA
 
 
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart2()
+    Private Sub InitializeOperateTab()
         '
         ' clstPorts
         '

@@ -800,11 +800,11 @@ Partial Class FrmRALLELIA
         Me.clstPorts.AccessibleDescription = "Checked ListBox to display the 4 main COM ports."
         Me.clstPorts.AccessibleName = "ComPorts CheckedListBox"
         Me.clstPorts.Enabled = False
-        InitializeComponentPart2()
-        InitializeComponentPart3()
-        InitializeComponentPart4()
-        InitializeComponentPart5()
-        InitializeComponentPart6()
+        InitializeOperateTab()
+        InitializeGraphAndLastSummary()
+        InitializeParameterTabs()
+        InitializeAdvancedTab()
+        InitializeHeaderAndForm()
     End Sub
 #End Region
 

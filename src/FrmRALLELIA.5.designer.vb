@@ -2,7 +2,7 @@ Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
 
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart5()
+    Private Sub InitializeAdvancedTab()
         '
         'txtWork
         '

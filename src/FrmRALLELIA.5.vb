@@ -10,7 +10,7 @@ Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
 
 #Region "Windows Form Designer generated code "
-    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart3()
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeGraphAndLastSummary()
         '
         'GrGraph
         '

@@ -4,11 +4,8 @@ Imports System.Math
 Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form
 
-    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart6()
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeHeaderAndForm()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(FrmRALLELIA))
-        'NOTE: The following procedure is required by the Windows Form Designer
-        'It can be modified using the Windows Form Designer.  
-        'Do not modify it using the code editor.
         LbLDynWgtAfterCorrection.Size = New System.Drawing.Size(140, 32)
         LbLDynWgtAfterCorrection.TabIndex = 5
         LbLDynWgtAfterCorrection.Text = "0"

@@ -6,7 +6,7 @@ Partial Public Class FrmRALLELIA
 
 #Region " Windows Form Designer generated code "
 
-    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponentPart4()
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeParameterTabs()
 
         Me.LbLOperator_parameters_Info.Size = New System.Drawing.Size(288, 72)
         Me.LbLOperator_parameters_Info.TabIndex = 167

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports Xunit
 
-''' <summary>Product name and library (issue 7), log to file and Show Details (issue 8).</summary>
+''' <summary>Product name and library, log to file and Show Details.</summary>
 <Collection("Program")>
 Public Class LibraryLogTests
     Private ReadOnly P As ProgramFixture

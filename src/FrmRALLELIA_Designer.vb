@@ -1,4 +1,0 @@
-Partial Class FrmRALLELIA
-    Inherits System.Windows.Forms.Form
-
-End Class
