@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 ''' <summary>
-''' Port selection at start-up (F_SEL_PRT). The start loop in FrmRALLELIA.8.vb calls
+''' Port selection at start-up (F_SEL_PRT). The start loop in FrmRALLELIA.StartUp.vb calls
 ''' Get_Port_NumberFromFile on every pass. One port takes two passes:
 ''' 1. the port is read from the config file (or chosen by the user in this window when there
 '''    is none, or the saved one proved not to be a board) and returned while iFirstRS485Address
@@ -193,7 +193,7 @@ Public Class FrmSelectPort
     End Function
 
     ''' <summary>
-    ''' Runs the RS-485 address scan (AddressScan, FrmRALLELIA.13.vb) on m_ELRELIOPort in a new
+    ''' Runs the RS-485 address scan (AddressScan, FrmRALLELIA.AddressScanAndRead.vb) on m_ELRELIOPort in a new
     ''' F_SEL_RS485Address window, whose Stop button ends it. Returns iFirstRS485Address: 0 for a
     ''' single board, 1..64 for the first address found, 999 when none was found.
     ''' </summary>

@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' The RS-485 address scan window (F_SEL_RS485Address). FrmSelectPort.Scan_RS_485_Address makes
-''' it and shows it; AddressScan (FrmRALLELIA.13.vb) paints chkAddressList while it waits for the
+''' it and shows it; AddressScan (FrmRALLELIA.AddressScanAndRead.vb) paints chkAddressList while it waits for the
 ''' board, shows the PC baud rate in LbLPCBaudrate and hands the reply to AddressesScanning.
 ''' Check boxes 1..64 stand for the addresses: ColChecked_And_Not_Detected = scanned, no board;
 ''' ColChecked_And_Detected = a board answered; ColUnchecked = not scanned.
