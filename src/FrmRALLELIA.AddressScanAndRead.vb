@@ -10,7 +10,7 @@ Partial Public Class FrmRALLELIA
 
     Friend Function AddressScan(ByVal NewAddress As Integer) As String
 
-        Dim iFuncStep, NumberOfPorts, iPort, iWaitingTimeAddress, CurrentTicks, iCount As Integer
+        Dim iFuncStep, iWaitingTimeAddress, CurrentTicks, iCount As Integer
         Dim Good_baudrate2 As Boolean
         Dim SumInpStr, InpStr As String
         Dim i, j, k, iCounterReadRetry, iReadCount As Integer
@@ -262,7 +262,6 @@ Partial Public Class FrmRALLELIA
         Dim CBS As CheckState
         Dim iStop, iMenuIndex As Integer
 
-        iFirstRS485Address = iFirstRS485Address
         iPrev_RS485Address = iFirstRS485Address
         i = 0
         iStop = -1
@@ -300,7 +299,6 @@ Partial Public Class FrmRALLELIA
     Private Sub SelectRS485address_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CMenuItem1.Click
         Dim iFound485, i, iNewRS485Address As Integer
         Dim sCommand, sNewAddress As String
-        Dim sCM As String
 
         sCommand = sender.text
         sNewAddress = sender.text
@@ -496,8 +494,6 @@ Partial Public Class FrmRALLELIA
         Dim iUnitCode As Integer
         Dim iResolIndex As Integer
         Dim sCurResolutionFormat As String
-        Dim sWrite_Format As String
-        Dim sReadCommand As String
         Is_Default_Value = False
         iWriteFormat = 10
 
@@ -569,10 +565,6 @@ Partial Public Class FrmRALLELIA
 
     Private Sub Read_Filters_Parameters()
         Dim iWriteFormat As Integer
-        Dim fVal As Single
-        Dim sDefVal As String
-        Dim sWrite_Format As String
-        Dim sReadCommand As String
 
         Is_Default_Value = False
         iWriteFormat = 10
@@ -590,10 +582,7 @@ Partial Public Class FrmRALLELIA
 
     Private Sub Read_Auto_Zero_Parameters()
         Dim sTemp As String
-        Dim fVal As Single
-        Dim iFound As Integer
         Dim sError As String
-        Dim sReadCommand As String
 
         LBLWork.BackColor = Me.BackColor
         Read_ELRELIO_WIM(cR_WIM_AUTOZERO_WGT_ACT_N, LBLWork, "0", sTemp, cD_WIM_AUTOZERO_WGT_ACT_N)
@@ -636,7 +625,6 @@ Partial Public Class FrmRALLELIA
 
     Private Function Is_theBoard_in_Gen_Mode() As Integer
         Dim iTestResult, iCounter As Integer
-        Dim sAnswer As String
         Dim sTemp As String
 
         Try
@@ -683,7 +671,6 @@ Partial Public Class FrmRALLELIA
 
         Dim sReadCommand As String
         Dim sTemp As String
-        Dim iFound As Integer
 
         ' Each register is read only while its flag is 1, and the flag is cleared after the read.
         ' A second call does nothing until Init_ReadAfterSave_Flag(1) runs again.
@@ -727,7 +714,6 @@ Partial Public Class FrmRALLELIA
         Dim i As Integer
         Dim sReadCommand As String
         Dim sTemp As String
-        Dim iFound As Integer
 
         sReadCommand = "R" + iAddress.ToString() + Chr(13)
 

@@ -119,7 +119,6 @@ Partial Public Class FrmRALLELIA
         Dim ii As Integer
 
         Dim ELRELIO_Command_ID As String
-        Dim Response_ELRELIO_Command_ID As String
         sResponse = ""
 
         ' The command ID is the text between the first character and the first CR. "R23" + CR
@@ -398,11 +397,9 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Private Sub SaveToBoard_WIM_Parameters()
-        Dim fNew As Single
         Dim i32_ParaNew As Integer
         Dim i32_ParaValue As Integer
         Dim sResponse As String
-        Dim i As Integer
 
         iTime_SavetoBoard(31) = GlobalConsts.GetTickCount
         Do_btnSaveToBord_Enabled2(False)
@@ -483,7 +480,6 @@ Partial Public Class FrmRALLELIA
     End Sub
 
     Private Sub SaveToBoard_Filters()
-        Dim sResponse As String
 
 
         Do_btnSaveToBord_Enabled2(False)
@@ -562,12 +558,9 @@ Partial Public Class FrmRALLELIA
                               ByVal sResponseFormat As String, ByRef sResponse As String)
 
         Dim i_Pos As Integer
-        Dim i_Pos2 As Integer
         Dim j As Integer
         Dim W_command_ID As String
         Dim W_cmd As String
-        Dim Response_ELRELIO_Command_ID As String
-        Dim W_command_1 As String
         Dim W_command_2 As String
         Dim iCounterErrors As Integer = 0
         Dim sRes As String

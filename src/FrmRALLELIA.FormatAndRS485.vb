@@ -377,7 +377,6 @@ Partial Public Class FrmRALLELIA
     End Sub
     Private Function Read_I_O_Status(ByVal I_O As String) As String
 
-        Const sMethod As String = "Read_I_O_Status"
 
         Try
             ' A single letter, "I" or "O", is sent. At most 6 bytes are read back, and "" is

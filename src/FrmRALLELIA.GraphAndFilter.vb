@@ -544,8 +544,8 @@ Partial Public Class FrmRALLELIA
     End Function
 
     Public Sub Do_ClearLastSummery(ByVal sCommand As String)
-        Dim ii, iBytesRead, iCrPos, nn As Int32
-        Dim sErrMsg, sReply, sE, sS, sD As String
+        Dim iBytesRead, iCrPos As Int32
+        Dim sErrMsg, sReply As String
         Dim sRMsg As String = "Do_ClearLastSummery"
 
         sErrMsg = ""

@@ -321,7 +321,6 @@ Partial Public Class FrmRALLELIA
         btnStartOperate.BringToFront()
         Me.LbLFailCapLLast.Visible = bValue
         Me.LbLFailCapLT.Visible = bValue
-        Me.LbLFailCapLT.Visible = bValue
         Me.LbLItemsFailT.Visible = bValue
         Me.LbLItemsFailLast.Visible = bValue
         Me.LbLPcentFailLast.Visible = bValue

@@ -531,7 +531,7 @@ Partial Public Class FrmRALLELIA
       ' Only the zero limits can block saving here, and equality is rejected because L_E is 0. Any
       ' exception is logged and the function still returns True.
       If ValidationTest2(txtZeroMax, txtZeroMin, LbLZeroMax, LbLZeroMin, cLess) = False Then
-        Return False : Exit Function
+        Return False
       End If
 
       ' When set point 1's minimum exceeds its maximum, all three minima fall back to
@@ -594,13 +594,13 @@ Partial Public Class FrmRALLELIA
       f2 = Convert.ToSingle(txtLoContr.Text)
       f1 = Convert.ToSingle(txtHiContr.Text)
       If f1 > f2 Then
-        Return True : Exit Function
+        Return True
       End If
 
       If f1 = f2 Then
         If L_E = cLess_and_EQ Then
           Call Do_txt_enabled(True)
-          Return True : Exit Function
+          Return True
 
         End If
       End If
@@ -624,7 +624,7 @@ Partial Public Class FrmRALLELIA
       txtHiContr.Enabled = True
       txtLoContr.Enabled = True
 
-      Return False : Exit Function
+      Return False
 
     Catch e As Exception
       S = e.Message
@@ -645,7 +645,7 @@ Partial Public Class FrmRALLELIA
       ' 1500 > 1400. Equal values fail.
       f1 = 1000.0 * Convert.ToSingle(txtHiContr_x_1000.Text)
       If f1 > f2 Then
-        Return True : Exit Function
+        Return True
       End If
 
       lblErrMessage.Text = LbLHiContr.Text & " < " & LblLoContr.Text
@@ -654,7 +654,7 @@ Partial Public Class FrmRALLELIA
       ErrorHiControl = txtHiContr_x_1000
       ErrorLoControl = txtLoContr
 
-      Return False : Exit Function
+      Return False
 
     Catch e As Exception
       S = e.Message
@@ -693,8 +693,8 @@ Partial Public Class FrmRALLELIA
     Dim i_Decimals As Byte
     Dim s_Resolution, s_resultFormat As String
     Dim minus_sign, result_before_decimal_point As String
-    Dim result_after_decimal_point, ss As String
-    Dim s_final, s_final_capacity As String
+    Dim ss As String
+    Dim s_final As String
 
     GetFinalResolution(ResolutionIndex, s_Resolution)
     ss = GetDecimals(ResolutionIndex)

@@ -1,4 +1,3 @@
-Imports SDManNameSpace.clSDMan
 Imports NineRays.Win.Widgets
 
 Partial Public Class FrmRALLELIA

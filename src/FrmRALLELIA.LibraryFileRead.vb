@@ -1,6 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports SerialFileIO
 Partial Public Class FrmRALLELIA
 	Inherits System.Windows.Forms.Form
     Function Read_CHW_Param_From_Library(ByVal sShortLibName As String) As Integer
@@ -369,7 +368,6 @@ Partial Public Class FrmRALLELIA
     Function Read_Line_from_File(ByVal iFL As Integer, ByVal Param_Name As String, ByRef CTRL As Control, ByVal sFormat As String) As String
         Dim iTagLen, iTagPos, iLineLen As Integer
         Dim ValStr As String
-        Dim sTmp As String
         Dim sLine As String
 
         sLine = ""

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports SDMan.SerialPortManager
 Imports NineRays.Win.Widgets
 
 

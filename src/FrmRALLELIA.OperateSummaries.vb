@@ -104,7 +104,6 @@ Partial Public Class FrmRALLELIA
             iCounterUnderT = iCounterUnderT + 1
             fAverageUnderT = CSng(fSumUnderT / iCounterUnderT)
             LbLItemsUnderT.Text = CStr(iCounterUnderT)
-            LbLItemsUnderT.Text = CStr(iCounterUnderT)
             LbLAverageUnderT.Text = fAverageUnderT.ToString(gsCurResolutionFormat)
 
             fEL_Lo = fResultWeight
@@ -134,7 +133,6 @@ Partial Public Class FrmRALLELIA
                 fSumPassT = fSumPassT + fResultWeight
                 iCounterPassT = iCounterPassT + 1
                 fAveragePassT = CSng(fSumPassT / iCounterPassT)
-                LbLItemsPassT.Text = CStr(iCounterPassT)
                 LbLItemsPassT.Text = CStr(iCounterPassT)
                 LbLAveragePassT.Text = fAveragePassT.ToString(gsCurResolutionFormat)
             End If

@@ -85,7 +85,6 @@ Partial Public Class FrmRALLELIA
                                     ' Both limits are inclusive. An out-of-range value is not
                                     ' shown and does not set the modified flag.
                                     If fMinValue <= fFloatValue And fFloatValue <= fMaxValue Then
-                                        s = s
                                         CTRL.Text = s
                                     Else
                                         s = csInvLibFile

@@ -118,7 +118,6 @@ Partial Public Class FrmRALLELIA
             End If
 
 
-            iFirstRS485Address = iFirstRS485Address
             ' While the address still holds the 999 set above, the stored port is accepted and
             ' saved without probing the board.
             If iFirstRS485Address = 999 Then
@@ -287,7 +286,6 @@ exit_from_if_2:
         Dim i, LocId1, Flag1, Type1 As Integer
         Dim ID1 As Integer
         Dim SerialNumber1 As String
-        Dim Description1 As String
 
         Dim k As Integer ' i = number of devices
         Dim ftStatus As Integer
@@ -430,7 +428,6 @@ Start_again:
         m_ELRELIOPort = port
 
 
-        Const sExitString = "="
         TimeoutCounter = 0
         Try
             m_CommPort.Close()
@@ -447,14 +444,12 @@ Start_again:
 Restart:
             Try
                 Dim iA As Short
-                Dim i, j As Integer
                 Dim c As Integer
                 Dim iBytesRead As Integer
                 Dim iFastModeRetries As Integer
                 Dim ReturnedString As String
                 Dim sFirstChar As String
-                Dim Charge_Flag As Boolean
-                Dim sDetectedSuffix, sOrgTitle As String
+                Dim sDetectedSuffix As String
                 Dim iDotPos As Short
 
                 Do
@@ -489,7 +484,6 @@ Restart:
                         MessageBox.Show("No response from address " + sFirstRS485Address + Chr(10) + Chr(13) + _
                              "Please select another address.", "Attention!!!", MessageBoxButtons.OK)
                         F_SEL_RS485Address.Visible = True
-                        iPrev_RS485Address = iPrev_RS485Address
                         Return False
                     End If
 
@@ -663,8 +657,6 @@ Read_data:
     Private Sub do_A2D_WGT()
 
         Dim iWrong_A2D_Counter As Integer
-        Dim ReturnedString As String
-        Dim Flag_Key_Pressed As Boolean
         Dim Start_cTick As Integer
         Dim fTemp As Double
         Dim TestCounter As Long
@@ -714,7 +706,6 @@ restart_point:
                     '===========================================
 
                     If UserClickedSetPoint_Flag Then
-                        SPCurrIndex = SPCurrIndex
                         If SPchecked Then
                             Do_Output_On(CByte(SPCurrIndex))
                         Else

@@ -9,8 +9,6 @@ Imports System.Windows.Forms
 Imports System.Drawing
 Imports NineRays.Win.Widgets
 Imports RALLELIA.Declarations
-Imports RALLELIA.Classes
-Imports RALLELIA.GlobalArrays
 
 Partial Public Class FrmRALLELIA
     Inherits System.Windows.Forms.Form

@@ -81,11 +81,7 @@ Partial Public Class FrmRALLELIA
         Dim FontSizeScale As Single
         Dim SM_CYCAPTION_NO_SCALED As Single
         Dim TmpLeft As Single
-        Dim TmpRight As Single
         Dim TmpTop As Single
-        Dim TmpBottom As Single
-        Dim TmpWidth As Single
-        Dim TmpHeight As Single
 
         Dim FraContainer_Left As Single
         Dim FraContainer_Top As Single
@@ -168,11 +164,8 @@ Partial Public Class FrmRALLELIA
 
         '=========================================================
         'Compute the left point
-        Dim yNew As Single
         Dim xNew As Single
-        Dim xvirtKeyB_New As Single
         Dim x_no_scale1 As Single
-        Dim x_no_scale2 As Single
 
         Select Case gsdrSender
 

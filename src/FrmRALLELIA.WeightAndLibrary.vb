@@ -17,7 +17,7 @@ Partial Public Class FrmRALLELIA
 
         Dim iRetCode As Integer = 0
         Dim sA2D As String
-        Dim buf_str, Received_String As String
+        Dim Received_String As String
         Dim ibuf As Integer
 
         Try
