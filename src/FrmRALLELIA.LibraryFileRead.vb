@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Partial Public Class FrmRALLELIA
 	Inherits System.Windows.Forms.Form
-    Function Read_CHW_Param_From_Library(ByVal sShortLibName As String) As Integer
+    Function Read_CHW_Param_From_Library(ByVal sLibFileName As String) As Integer
         Dim ErrMsg As String
         Dim LIB_file As Integer
         Dim sLine As String
@@ -16,11 +16,11 @@ Partial Public Class FrmRALLELIA
         ' This loop exists only for the Retry path in the Catch. Every normal pass ends at Exit
         ' Function, so it runs more than once only after Retry, and File.Exists is checked again
         ' each time.
-        Do While File.Exists(sShortLibName)
+        Do While File.Exists(sLibFileName)
             LIB_file = FreeFile()
 
             Try
-                FileOpen(LIB_file, sShortLibName, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
+                FileOpen(LIB_file, sLibFileName, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
 
                 ' This is cleared before reading because Read_Line_from_File sets it when a
                 ' numeric value changes on reformatting. The result code below depends on it.
@@ -42,7 +42,7 @@ Partial Public Class FrmRALLELIA
 
                     ' A product name that matches this file's own name plus ".txt" is shown in its
                     ' short form. Any other name is shown exactly as stored.
-                    If (Get_Short_FileName(sLine) + ".txt") = Get_Short_FileName(sShortLibName) Then
+                    If (Get_Short_FileName(sLine) + ".txt") = Get_Short_FileName(sLibFileName) Then
                         Me.txtMaterial_Name.Text = Get_Short_FileName(sLine)
                     Else
                         Me.txtMaterial_Name.Text = sLine
@@ -331,7 +331,7 @@ Partial Public Class FrmRALLELIA
 
                 FileClose(LIB_file)
 
-                ErrMsg = "Library file:" & sShortLibName
+                ErrMsg = "Library file:" & sLibFileName
                 ErrMsg = ErrMsg & vbLf & vbCr & "is probably being used by another application."
 
                 ErrMsg = ErrMsg & vbLf & vbCr & "Options:"
