@@ -786,8 +786,7 @@ Partial Public Class FrmRALLELIA
             ShowLBLErrorMessage(GlobalConsts.ErrorHiControl)
             ShowLBLErrorMessage(GlobalConsts.ErrorLoControl)
             If lblErrMessage.Text = "Data not changed" Or lblErrMessage.Text.IndexOf("Setpoint") >= 0 Then
-                ' "Data not changed" and setpoint messages clear once the counter passes
-                ' 50.
+                ' "Data not changed" and setpoint messages clear once the counter passes 50.
                 If Timer_counter > 50 Then
                     lblErrMessage.Text = ""
                     lblErrMessage.Visible = False
